@@ -1,0 +1,55 @@
+Partial Class KaimeAddForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ChkF1Chaku2ShaNo2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF1Chaku2ShaNo1 As System.Windows.Forms.CheckBox
+    Friend WithEvents BtnF1Tenkai2RT As System.Windows.Forms.Button
+    Friend WithEvents LblF1Chaku3 As System.Windows.Forms.Label
+    Friend WithEvents LblF1Chaku2 As System.Windows.Forms.Label
+    Friend WithEvents LblF1Chaku1 As System.Windows.Forms.Label
+    Friend WithEvents BtnF1Tenkai3RF As System.Windows.Forms.Button
+    Public WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents BtnF2Tenkai3RF As System.Windows.Forms.Button
+    Friend WithEvents LblF2Chaku2 As System.Windows.Forms.Label
+    Friend WithEvents LblF2Chaku1 As System.Windows.Forms.Label
+    Friend WithEvents ChkF2Chaku2ShaNo9 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo8 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo7 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo6 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo5 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo4 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo3 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku2ShaNo1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo9 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo8 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo7 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo6 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo5 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo4 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo3 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkF2Chaku1ShaNo1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CboNinkiKakeshiki As System.Windows.Forms.ComboBox
+    Friend WithEvents LblNinki3 As System.Windows.Forms.Label
+    Friend WithEvents LblNinki1 As System.Windows.Forms.Label
+    Friend WithEvents LblNinki2 As System.Windows.Forms.Label
+    Friend WithEvents CboOddsHaniKakeshiki As System.Windows.Forms.ComboBox
+    Friend WithEvents NumericUpDownNinkiNinkiF As NumericUpDown
+    Friend WithEvents NumericUpDownNinkiNinkiT As NumericUpDown
+    Friend WithEvents NumericUpDownOddsHaniOddsT As NumericUpDown
+    Friend WithEvents NumericUpDownOddsHaniOddsF As NumericUpDown
+    Friend WithEvents LblOddsHani3 As Label
+    Friend WithEvents LblOddsHani1 As Label
+    Friend WithEvents LblOddsHani2 As Label
+    Friend WithEvents CboOddsBorderKaimeKakeshiki As ComboBox
+    Friend WithEvents LblOddsBorder3 As Label
+    Friend WithEvents LblOddsBorder2 As Label
+    Friend WithEvents LblOddsBorder1 As Label
+    Friend WithEvents NumericUpDownOddsBorderTensu As NumericUpDown
+    Friend WithEvents NumericUpDownOddsBorderOdds As NumericUpDown
+    Friend WithEvents BtnNinkiTenkai As Button
+    Friend WithEvents BtnOddsHaniTenkai As Button
+    Friend WithEvents BtnOddsBorderTenkai As Button
+    Public WithEvents FraNagashi1 As GroupBox
+End Class
