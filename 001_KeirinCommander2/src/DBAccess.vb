@@ -474,9 +474,9 @@ Module DBAccess
                                     ' written.
                                     tran.Commit()
                                 Catch ex As Exception
-                                    ' Rollback runs only after AppMsgBox.MsgBox returns; until
+                                    ' Rollback runs only after TopMostBox.Show returns; until
                                     ' then the transaction and the mutex stay held.
-                                    Call AppMsgBox.MsgBox(ex.Message, MsgBoxStyle.OkOnly, Nothing)
+                                    Call TopMostBox.Show(ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.None)
                                     ' The exception is not rethrown after the rollback, so
                                     ' ErrorModule never sees it and the method returns normally.
                                     tran.Rollback()

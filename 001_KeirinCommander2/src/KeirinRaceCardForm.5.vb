@@ -202,12 +202,12 @@ Partial Friend Class KeirinRaceCardForm
             'セル内データは折り返し　※このプロパティはスタイルではないので注意
             C1FlexGridSelectOddsKachishiki.Styles.Normal.WordWrap = True
             '初期の列数は1、行数は7
-            C１FlexGridSelectOddsKachishiki.Cols.Count = 1
-            C１FlexGridSelectOddsKachishiki.Cols.Fixed = 0
+            C1FlexGridSelectOddsKachishiki.Cols.Count = 1
+            C1FlexGridSelectOddsKachishiki.Cols.Fixed = 0
             C1FlexGridSelectOddsKachishiki.Cols.Frozen = 0
-            C１FlexGridSelectOddsKachishiki.Rows.Count = 7
-            C１FlexGridSelectOddsKachishiki.Rows.Fixed = 0
-            C１FlexGridSelectOddsKachishiki.Rows.Frozen = 0
+            C1FlexGridSelectOddsKachishiki.Rows.Count = 7
+            C1FlexGridSelectOddsKachishiki.Rows.Fixed = 0
+            C1FlexGridSelectOddsKachishiki.Rows.Frozen = 0
             '入力不可
             C1FlexGridSelectOddsKachishiki.AllowEditing = False
             'セルの結合は個別に指定
@@ -226,7 +226,7 @@ Partial Friend Class KeirinRaceCardForm
             C1FlexGridSelectOddsKachishiki.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.XpThemes
             '行の高さの設定
             For intRow As Integer = 0 To 6
-                C１FlexGridSelectOddsKachishiki.Rows(intRow).Height = 35
+                C1FlexGridSelectOddsKachishiki.Rows(intRow).Height = 35
             Next
             ' Each radio button is hosted in row r, column 0, so Rows.Count must already be 7 and
             ' _OddsKachishiki must already exist. Entries are appended, and nothing here empties
@@ -308,7 +308,7 @@ Partial Friend Class KeirinRaceCardForm
             'フォーカスした時は細い点線で表示する。
             C1FlexGridType1OddsHyo.FocusRect = FocusRectEnum.Light
             'フォーカスしたときハイライトさせない
-            C１FlexGridType1OddsHyo.HighLight = 0  'ハイライトさせない
+            C1FlexGridType1OddsHyo.HighLight = 0  'ハイライトさせない
             '境界線の形状をテーマに合わせる
             C1FlexGridType1OddsHyo.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.XpThemes
             '行の高さの設定

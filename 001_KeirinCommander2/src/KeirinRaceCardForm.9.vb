@@ -4,7 +4,6 @@ Partial Friend Class KeirinRaceCardForm
     Inherits System.Windows.Forms.Form
 
 #Region "クラス内変数定義"
-    Private _LineKeitai$
 #End Region
 
 
@@ -12,7 +11,7 @@ Partial Friend Class KeirinRaceCardForm
     Private Sub SetNarabiYoso()
         'スレッドセーフコード
         If Me.InvokeRequired Then
-            Dim DG As New MySubDelegate(AddressOf SetNarabiYoso)
+            Dim DG As New Delegate0(AddressOf SetNarabiYoso)
             Me.Invoke(DG)
             Exit Sub
         End If
