@@ -1675,6 +1675,7 @@ Module DBAccess
                                 ' The result columns are always overwritten with the downloaded
                                 ' values, whether empty or not.
                                 dt.Rows(0).Item("kakuteiFlg") = resultData.kakuteiFlg
+                                dt.Rows(0).Item("chushiFlg") = resultData.chushiFlg
                                 dt.Rows(0).Item("kekka1") = resultData.result1
                                 dt.Rows(0).Item("kekka2") = resultData.result2
                                 dt.Rows(0).Item("kekka3") = resultData.result3

@@ -275,12 +275,9 @@ Partial Friend Class KeirinRaceCardForm
 
             'オッズ変動率
             Dim oddsChoseiRitsu(8) As Integer
-            Dim oddsChoseiRitsuTmp As Integer =
-                CInt(RegistryCom.GetCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "OddsAdjustmentPercentage", REG_INI_ODDS_ADJUSTMENT_PERCENTAGE.ToString))
-            ' Element 0 is left unused, and all eight slots get the same percentage from the
-            ' registry.
+            ' Element 0 is left unused; slot i gets bet type i's percentage from the registry.
             For i As Integer = 1 To 8
-                oddsChoseiRitsu(i) = oddsChoseiRitsuTmp
+                oddsChoseiRitsu(i) = CInt(RegistryCom.GetCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "Odds" & i & "AdjustmentPercentage", REG_INI_ODDS_ADJUSTMENT_PERCENTAGE.ToString))
             Next
             cond.oddsChoseiRitsu = oddsChoseiRitsu
 

@@ -316,7 +316,7 @@ Partial Friend Class KeirinRaceCardForm
     End Sub
 
     ' 購入履歴集計
-    Private Function GetKonyuRirekiShushi(ByVal pSqlConn As SQLiteConnection, ByVal pKaisaibi As String, ByVal pKaijyoNo As String, ByVal pRaceNo As String, ByRef pToshikin As Integer, ByRef pHaraimodoshi As Integer) As Boolean
+    Friend Shared Function GetKonyuRirekiShushi(ByVal pSqlConn As SQLiteConnection, ByVal pKaisaibi As String, ByVal pKaijyoNo As String, ByVal pRaceNo As String, ByRef pToshikin As Integer, ByRef pHaraimodoshi As Integer) As Boolean
 
         ' The ByRef totals are reset first so a race without history reports 0 rather than stale
         ' values.

@@ -359,7 +359,7 @@ Partial Friend Class KeirinRaceCardForm
 
             'オッズ調整
             For ix = 1 To 7
-                _OddsAdjustmentPercentage(ix) = CType(RegistryCom.GetCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "OddsAdjustmentPercentage", REG_INI_ODDS_ADJUSTMENT_PERCENTAGE.ToString), Integer)
+                _OddsAdjustmentPercentage(ix) = CType(RegistryCom.GetCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "Odds" & ix & "AdjustmentPercentage", REG_INI_ODDS_ADJUSTMENT_PERCENTAGE.ToString), Integer)
             Next
             For ix = 1 To 7
                 _OddsMoji(ix) = DBAccess.GetOddsMoji(_Kaisaibi, _KaijyoNo, _RaceNo, ix)

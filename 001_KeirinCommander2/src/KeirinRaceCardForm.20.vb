@@ -34,7 +34,7 @@ Partial Friend Class KeirinRaceCardForm
             If ColIndex = 0 AndAlso RowIndex = 0 Then
                 ' An empty venue number still builds a URL, with a blank query value.
                 Dim url As String = "http://keirin.jp/pc/jyoguide?jocd=" & _KaijyoNo
-                WebCom.WebNavigate1(url)
+                KeirinWeb.WebNavigate(url)
             End If
         Catch ex As Exception
             ExceptionProcess(ex)

@@ -178,8 +178,8 @@ Partial Friend Class KeirinRaceCardForm
 
                             ' These settings are read again on every load with a default of "0".
                             ' CInt throws if a stored value is not numeric.
-                            _TimeAlertSound1 = CInt(GetCurrentUserRegistry(REG_ENV_SUBKEY, "TimeAlertSound1", "0"))
-                            _TimeAlertSound2 = CInt(GetCurrentUserRegistry(REG_ENV_SUBKEY, "TimeAlertSound2", "0"))
+                            _TimeAlertSound1 = CInt(RegistryCom.GetCurrentUserRegistry(REG_ENV_SUBKEY, "TimeAlertSound1", "0"))
+                            _TimeAlertSound2 = CInt(RegistryCom.GetCurrentUserRegistry(REG_ENV_SUBKEY, "TimeAlertSound2", "0"))
                             SetTimeColor()
                         End If
                     End Using

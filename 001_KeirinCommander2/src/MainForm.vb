@@ -286,6 +286,7 @@ Partial Class MainForm
 								' last one partly filled.
 								_RaceInfo(cnt).denwaShimekiriDateTime = CDate(Mid(pKaisaibi, 1, 4) & "/" & Mid(pKaisaibi, 5, 2) & "/" & Mid(pKaisaibi, 7, 2) & " " & Mid(denwaShimekiri, 1, 2) & ":" & Mid(denwaShimekiri, 3, 2))
 								_RaceInfo(cnt).ninzu = TypeChangeCom.DBNull2Str(dtb.Rows(i)("ninzu"))
+								_RaceInfo(cnt).chushiFlg = TypeChangeCom.DBNull2Str(dtb.Rows(i)("chushiFlg"))
 								' A NULL vote count shows as blank rather than "0票". For example,
 								' 12345 is shown as "12,345票".
 								If Not TypeOf dtb.Rows(i)("hatsubaiHyosu1") Is System.DBNull Then

@@ -296,6 +296,11 @@ Public Class KeirinJPDataAccess
     ''' The wait is multiplied by the retry number, giving 500 ms and then 1000 ms.
     ''' </summary>
     Const HTTP_RETRY_WAIT As Integer = 500      ' 再試行までの待機時間(ms)
+    ''' <summary>
+    ''' Base address of the JSON interface, read once from the appSettings value KeirinJPJsonUrl;
+    ''' the racing site's own address when that value is absent.
+    ''' </summary>
+    Private Shared ReadOnly JSON_URL As String = If(System.Configuration.ConfigurationManager.AppSettings("KeirinJPJsonUrl"), "https://keirin.jp/pc/json")
 #End Region
 
 #Region "コンストラクタ"
@@ -512,7 +517,7 @@ Public Class KeirinJPDataAccess
 
         Try
             Dim wUrl As String
-            wUrl = "https://keirin.jp/pc/json?kday=" & pKaisaibi & "&type=JSJ057"
+            wUrl = JSON_URL & "?kday=" & pKaisaibi & "&type=JSJ057"
 
             ' Short settings: a dead service fails here after about 10.5 s.
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
@@ -573,7 +578,7 @@ Public Class KeirinJPDataAccess
             wIdx = TypeChangeCom.str2Int(pRaceNo) - 1
 
             Dim wUrl As String
-            wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmK & "&type=JSJ001"
+            wUrl = JSON_URL & "?encp=" & pEncPrmK & "&type=JSJ001"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -657,7 +662,7 @@ Public Class KeirinJPDataAccess
                 Application.DoEvents()
 
                 '開催場一覧を取得
-                wUrl = "https://keirin.jp/pc/json?kday=" & pKaisaibi & "&type=JSJ057"
+                wUrl = JSON_URL & "?kday=" & pKaisaibi & "&type=JSJ057"
                 Dim wResData As String
                 Dim wCnt As Integer = 0
                 ' Every request in this method uses the long settings: 3 attempts of up to 10 s.
@@ -751,7 +756,7 @@ Public Class KeirinJPDataAccess
                 ' One JSJ001 request per meeting; the race counter restarts at 0 for each meeting.
                 For i As Integer = 1 To UBound(wBangumiData)
                     wRaceCnt = 0
-                    wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).encPrmK & "&type=JSJ001"
+                    wUrl = JSON_URL & "?encp=" & wBangumiData(i).encPrmK & "&type=JSJ001"
 
                     Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                         Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -811,7 +816,7 @@ Public Class KeirinJPDataAccess
                 ' before each use.
                 For i As Integer = 1 To UBound(wBangumiData)
 
-                    wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).encPrmK & "&type=JSJ002"
+                    wUrl = JSON_URL & "?encp=" & wBangumiData(i).encPrmK & "&type=JSJ002"
                     Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                         Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
                         Select Case wStatusCode
@@ -1045,7 +1050,7 @@ Public Class KeirinJPDataAccess
                         If wBangumiData(i).raceInfo(j).encPrmR <> "" Then
 
                             '発売状況(JST015)
-                            wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JST015"
+                            wUrl = JSON_URL & "?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JST015"
 
                             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1095,7 +1100,7 @@ Public Class KeirinJPDataAccess
                             End Using
 
                             '予想提供(JSJ011)
-                            wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ011"
+                            wUrl = JSON_URL & "?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ011"
 
                             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1203,7 +1208,7 @@ Public Class KeirinJPDataAccess
                             End Using
 
                             '種目別成績(JSJ009)
-                            wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ009"
+                            wUrl = JSON_URL & "?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ009"
 
                             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1252,7 +1257,7 @@ Public Class KeirinJPDataAccess
                             End Using
 
                             '対戦成績(JSJ008)
-                            wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ008"
+                            wUrl = JSON_URL & "?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ008"
 
                             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1303,7 +1308,7 @@ Public Class KeirinJPDataAccess
                             End Using
 
                             '並び予想(JSJ005)
-                            wUrl = "https://keirin.jp/pc/json?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ005"
+                            wUrl = JSON_URL & "?encp=" & wBangumiData(i).raceInfo(j).encPrmR & "&type=JSJ005"
 
                             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_LONG, HTTP_RETRY_LONG)
                                 Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1428,7 +1433,7 @@ Public Class KeirinJPDataAccess
 
             If pEncPrmR <> "" Then
                 '発売状況(JST015)
-                wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JST015"
+                wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JST015"
 
                 Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                     Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1475,7 +1480,7 @@ Public Class KeirinJPDataAccess
                 End Using
 
                 '予想提供(JSJ011)
-                wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JSJ011"
+                wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JSJ011"
 
                 Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                     Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1573,7 +1578,7 @@ Public Class KeirinJPDataAccess
                 End Using
 
                 '種目別成績(JSJ009)
-                wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JSJ009"
+                wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JSJ009"
 
                 Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                     Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1617,7 +1622,7 @@ Public Class KeirinJPDataAccess
                 End Using
 
                 '対戦成績(JSJ008)
-                wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JSJ008"
+                wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JSJ008"
 
                 Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                     Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1659,7 +1664,7 @@ Public Class KeirinJPDataAccess
                 End Using
 
                 '並び予想(JSJ005)
-                wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JSJ005"
+                wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JSJ005"
 
                 Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                     Dim wStatusCode As HttpStatusCode = wResponse.StatusCode
@@ -1797,7 +1802,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '二枠複のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=1&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=1&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -1865,7 +1870,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '二車単のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=2&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=2&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -1921,7 +1926,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '二枠単のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=3&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=3&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -1976,7 +1981,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '二車複のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=4&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=4&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -2033,7 +2038,7 @@ Public Class KeirinJPDataAccess
             Next
 
             'ワイドのオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=5&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=5&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -2090,7 +2095,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '三連単のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=6&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=6&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -2149,7 +2154,7 @@ Public Class KeirinJPDataAccess
             Next
 
             '三連複のオッズ
-            wUrl = "https://keirin.jp/pc/json?kake=7&mode=0&encp=" & pEncPrmR & "&type=JST011"
+            wUrl = JSON_URL & "?kake=7&mode=0&encp=" & pEncPrmR & "&type=JST011"
             Using wResponse As HttpWebResponse = GetResponseWithRetry(wUrl, HTTP_TIMEOUT_SHORT, HTTP_RETRY_SHORT)
                 wStatusCode = wResponse.StatusCode
                 Select Case wStatusCode
@@ -2261,7 +2266,7 @@ Public Class KeirinJPDataAccess
             Dim wSyaban As Integer
             Dim wKey As String
 
-            wUrl = "https://keirin.jp/pc/json?encp=" & pEncPrmR & "&type=JSJ012"
+            wUrl = JSON_URL & "?encp=" & pEncPrmR & "&type=JSJ012"
             wKey = ""
 
             Dim sb As New StringBuilder()

@@ -23,6 +23,12 @@ Public Class OddsCom
         Dim soteiTekichuRitsu As Decimal        '仮想的中率
         Dim kitaichi As Decimal
         Dim hantei As Integer
+        ''' <summary>
+        ''' GetSortOdds の並び順。CHOSEIMAE_KONYU は倍率(odds)の昇順で、並びがそのまま人気順になる。
+        ''' </summary>
+        Public Enum ODDSKBN
+            CHOSEIMAE_KONYU = 3
+        End Enum
     End Structure
 
     ''' <summary>
