@@ -17,6 +17,8 @@ Public Class KeirinBetTests
     Private ReadOnly _AppID As String = "kc2-bet-" & Guid.NewGuid.ToString("N")
     Private ReadOnly _Bet As New KeirinBet("1")
     Private Shared ReadOnly BLANK As New KeirinBet.LoginInfoStruct
+    ' LoginCom's refusal when no ID is set; the forms' own refusal when any login value is missing.
+    Private Const ID_NOT_SET As String = "ログイン情報（インターネット投票認証ID）が未設定です。" & vbCr & "投票ログイン情報設定画面で、設定を行ってください。"
     Private Const LOGIN_NOT_SET As String = "投票サイトのログイン情報が設定されていません。" & vbCr & vbCr & "メイン画面の［ログイン設定］で設定してください。"
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -69,7 +71,7 @@ Public Class KeirinBetTests
         Dim wCases = {(Lines(), "Ｅ買数", "購入する買目がありません。"),
                       (Lines(0, 0), "Ｅ購金", "買目の購入金額が全て０円です。"),
                       (wMany, "Ｅ買数", "購入する買目が多すぎます。"),
-                      (Lines(100, 0), "Ｅパス", "ログイン情報（インターネット投票認証ID）が未設定です。" & vbCr & "投票ログイン情報設定画面で、設定を行ってください。")}
+                      (Lines(100, 0), "Ｅパス", ID_NOT_SET)}
         Dim wTime As Stopwatch = Stopwatch.StartNew
         For Each c In wCases
             Dim wKaime As KaimeCom.KaimeStruct() = c.Item1
@@ -114,7 +116,7 @@ Public Class KeirinBetTests
         Assert.InRange(wTime.Elapsed.TotalSeconds, 60, 90)
         Assert.DoesNotContain(wKaime, Function(k) k.tohyoFlg <> 0)
 
-        ' One line per step through Kcommon.LogCom, none holding the ID, password or PIN.
+        ' The call's start, failure and end are logged through Kcommon.LogCom, with no ID, password or PIN.
         Dim wLog As String() = IO.Directory.GetFiles(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), _AppID, "log")).SelectMany(Function(p) IO.File.ReadAllLines(p)).ToArray
         Assert.Contains(wLog, Function(l) l.Contains("] 開始 ") AndAlso l.Contains("買目2点 合計300円"))
         Assert.Contains(wLog, Function(l) l.Contains("] 失敗(RETRY:) 手順2 ログインの途中 理由=一定時間を過ぎてもサーバーからの 買えた0/2点"))
@@ -166,7 +168,7 @@ Public Class KeirinBetTests
             Using wDialogs
                 f.BtnRefresh.PerformClick()
             End Using
-            Assert.Equal({"ログイン情報（インターネット投票認証ID）が未設定です。" & vbCr & "投票ログイン情報設定画面で、設定を行ってください。"}, wDialogs.Shown)
+            Assert.Equal({ID_NOT_SET}, wDialogs.Shown)
             Assert.Equal("0", RegistryCom.GetCurrentUserRegistry(REG_ZANDAKA_SUBKEY, "KonyuGendoKin", ""))
             Assert.True(f.BtnRefresh.Enabled)
         End Using
@@ -177,36 +179,43 @@ Public Class KeirinBetTests
     ''' </summary>
     <Fact>
     Public Sub RaceCardVoteChecksTheBetListAndRecordShushiWritesTheHistory()
+        ' A database of its own (the tables only), given back to the collection's other tests after.
+        Dim wPath As String = DBManager.DataBasePath
         DBManager.DataBasePath = IO.Path.Combine(IO.Path.GetTempPath(), "kc2-bet-" & Guid.NewGuid.ToString("N"))
-        DBManager.CheckCreateTable()
-        SaveLogin("", "", "")
-        Dim wKaimeField As FieldInfo = GetType(KeirinRaceCardForm).GetField("_Kaime", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Dim wDialogs As New Dialogs()
-        Using wDialogs, card As New KeirinRaceCardForm("20240529", "21", "01")
-            card.Show()
-            For Each wKaime In {Lines(), Lines(0, 0), Lines(100, 200)}
-                wKaimeField.SetValue(card, wKaime)
-                card.BtnTohyo.PerformClick()
-            Next
-            ' The last list is confirmed (はい), and KeirinBet refuses it for the missing login data.
-            Assert.Equal({"ベットする買目がありません。", "購入金額の合計が０円です。", "車券を購入しますか？",
-                          "ログイン情報（インターネット投票認証ID）が未設定です。" & vbCr & "投票ログイン情報設定画面で、設定を行ってください。",
-                          "車券購入ができませんでした。"}, wDialogs.Shown.Skip(wDialogs.Shown.Count - 5))
-            Assert.True(card.BtnTohyo.Enabled)
-
-            ' Two votes on the race: only the lines KeirinBet marked bought are recorded, each vote
-            ' as the next round, and the race's total is summed over both.
+        Try
+            DBManager.CheckCreateTable()
+            SaveLogin("", "", "")
+            Dim wKaimeField As FieldInfo = GetType(KeirinRaceCardForm).GetField("_Kaime", BindingFlags.Instance Or BindingFlags.NonPublic)
             Dim wRecord As MethodInfo = GetType(KeirinRaceCardForm).GetMethod("RecordShushi", BindingFlags.Instance Or BindingFlags.NonPublic)
-            Dim wVote1 As KaimeCom.KaimeStruct() = Lines(100, 0, 300)
-            wVote1(1).tohyoFlg = 1 : wVote1(3).tohyoFlg = 1
-            wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote1})
-            Dim wVote2 As KaimeCom.KaimeStruct() = Lines(500)
-            wVote2(1).tohyoFlg = 1
-            wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote2})
-        End Using
-        Assert.Equal({"1 1 1-2-3 100", "1 2 1-2-5 300", "2 1 1-2-3 500", "ShushiHyo 1 800 -800"},
-                     Query("SELECT CAST(konyuKai AS INTEGER) || ' ' || CAST(noId AS INTEGER) || ' ' || kaime || ' ' || CAST(toshikin AS INTEGER) FROM KonyuRireki" & RACE & " ORDER BY konyuKai, noId").Concat(
-                     Query("SELECT 'ShushiHyo ' || COUNT(*) || ' ' || CAST(SUM(toshiKin) AS INTEGER) || ' ' || CAST(SUM(rieki) AS INTEGER) FROM ShushiHyo" & RACE)))
+            Dim wDialogs As New Dialogs()
+            Using wDialogs, card As New KeirinRaceCardForm("20240529", "21", "01")
+                card.Show()
+                For Each wKaime In {Lines(), Lines(0, 0), Lines(100, 200)}
+                    wKaimeField.SetValue(card, wKaime)
+                    card.BtnTohyo.PerformClick()
+                Next
+                ' The last list is confirmed (はい), and KeirinBet refuses it for the missing login data.
+                Assert.Equal({"ベットする買目がありません。", "購入金額の合計が０円です。", "車券を購入しますか？",
+                              ID_NOT_SET, "車券購入ができませんでした。"}, wDialogs.Shown)
+                Assert.True(card.BtnTohyo.Enabled)
+
+                ' Two votes on the race: only the lines KeirinBet marked bought are recorded, each
+                ' vote as the next round, and the race's one total row sums both.
+                Dim wVote1 As KaimeCom.KaimeStruct() = Lines(100, 0, 300)
+                wVote1(1).tohyoFlg = 1 : wVote1(3).tohyoFlg = 1
+                wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote1})
+                Dim wVote2 As KaimeCom.KaimeStruct() = Lines(500)
+                wVote2(1).tohyoFlg = 1
+                wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote2})
+            End Using
+            ' RecordShushi showed no error.
+            Assert.Equal(5, wDialogs.Shown.Count)
+            Assert.Equal({"1 1 1-2-3 100", "1 2 1-2-5 300", "2 1 1-2-3 500", "ShushiHyo 1 900 -900"},
+                         Query("SELECT CAST(konyuKai AS INTEGER) || ' ' || CAST(noId AS INTEGER) || ' ' || kaime || ' ' || CAST(toshikin AS INTEGER) FROM KonyuRireki" & RACE & " ORDER BY konyuKai, noId").Concat(
+                         Query("SELECT 'ShushiHyo ' || COUNT(*) || ' ' || CAST(SUM(toshiKin) AS INTEGER) || ' ' || CAST(SUM(rieki) AS INTEGER) FROM ShushiHyo" & RACE)))
+        Finally
+            DBManager.DataBasePath = wPath
+        End Try
     End Sub
 
 End Class

@@ -401,7 +401,9 @@ Friend NotInheritable Class Dialogs
             Dim wText As String = MessageText(f)
             Shown.Add(If(wText, f.Text))
             If _Answers.Count > 0 AndAlso _Answers.Peek().Key.Invoke(f) Then
-                _Answers.Dequeue().Value.Invoke(f)
+                ' Run after this tick, so that the dialogs the answer opens are answered too.
+                Dim wAnswer As Action(Of Form) = _Answers.Dequeue().Value
+                f.BeginInvoke(New MethodInvoker(Sub() wAnswer(f)))
             ElseIf wText IsNot Nothing Then
                 Select Case CType(Field(f, "msgbox_buttons"), MessageBoxButtons)
                     Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
