@@ -188,25 +188,27 @@ Public Class KeirinBetTests
             Dim wKaimeField As FieldInfo = GetType(KeirinRaceCardForm).GetField("_Kaime", BindingFlags.Instance Or BindingFlags.NonPublic)
             Dim wRecord As MethodInfo = GetType(KeirinRaceCardForm).GetMethod("RecordShushi", BindingFlags.Instance Or BindingFlags.NonPublic)
             Dim wDialogs As New Dialogs()
-            Using wDialogs, card As New KeirinRaceCardForm("20240529", "21", "01")
-                card.Show()
-                For Each wKaime In {Lines(), Lines(0, 0), Lines(100, 200)}
-                    wKaimeField.SetValue(card, wKaime)
-                    card.BtnTohyo.PerformClick()
-                Next
-                ' The last list is confirmed (はい), and KeirinBet refuses it for the missing login data.
-                Assert.Equal({"ベットする買目がありません。", "購入金額の合計が０円です。", "車券を購入しますか？",
-                              ID_NOT_SET, "車券購入ができませんでした。"}, wDialogs.Shown)
-                Assert.True(card.BtnTohyo.Enabled)
+            Using wDialogs
+                Using card As New KeirinRaceCardForm("20240529", "21", "01")
+                    card.Show()
+                    For Each wKaime In {Lines(), Lines(0, 0), Lines(100, 200)}
+                        wKaimeField.SetValue(card, wKaime)
+                        card.BtnTohyo.PerformClick()
+                    Next
+                    ' The last list is confirmed (はい), and KeirinBet refuses it for the missing login data.
+                    Assert.Equal({"ベットする買目がありません。", "購入金額の合計が０円です。", "車券を購入しますか？",
+                                  ID_NOT_SET, "車券購入ができませんでした。"}, wDialogs.Shown)
+                    Assert.True(card.BtnTohyo.Enabled)
 
-                ' Two votes on the race: only the lines KeirinBet marked bought are recorded, each
-                ' vote as the next round, and the race's one total row sums both.
-                Dim wVote1 As KaimeCom.KaimeStruct() = Lines(100, 0, 300)
-                wVote1(1).tohyoFlg = 1 : wVote1(3).tohyoFlg = 1
-                wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote1})
-                Dim wVote2 As KaimeCom.KaimeStruct() = Lines(500)
-                wVote2(1).tohyoFlg = 1
-                wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote2})
+                    ' Two votes on the race: only the lines KeirinBet marked bought are recorded, each
+                    ' vote as the next round, and the race's one total row sums both.
+                    Dim wVote1 As KaimeCom.KaimeStruct() = Lines(100, 0, 300)
+                    wVote1(1).tohyoFlg = 1 : wVote1(3).tohyoFlg = 1
+                    wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote1})
+                    Dim wVote2 As KaimeCom.KaimeStruct() = Lines(500)
+                    wVote2(1).tohyoFlg = 1
+                    wRecord.Invoke(card, New Object() {"20240529", "21", "01", "1530", wVote2})
+                End Using
             End Using
             ' RecordShushi showed no error.
             Assert.Equal(5, wDialogs.Shown.Count)

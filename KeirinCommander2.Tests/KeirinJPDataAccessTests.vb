@@ -1,7 +1,6 @@
 Imports System.Configuration
 Imports System.Data.SQLite
 Imports System.IO
-Imports System.Reflection
 Imports KeirinCom
 
 ''' <summary>
@@ -14,15 +13,17 @@ End Class
 
 ''' <summary>
 ''' The stand-in (stubs/KeirinJPServer) at the KeirinJPJsonUrl of the tests' App.config, serving a
-''' copy of its data folder (the day 2024-05-29) to which a test may add answers of its own.
+''' copy of its data folder (the day 2024-05-29) to which a test may add answers of its own. The
+''' copy, beside the tests, is made afresh for each run and also holds the tests' databases.
 ''' </summary>
 Public Class KeirinJPStandIn
     Implements IDisposable
 
-    Public ReadOnly DataFolder As String = Path.Combine(Path.GetTempPath(), "KeirinJPStandIn" & Guid.NewGuid.ToString("N"))
+    Public ReadOnly DataFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "StandInData")
     Private ReadOnly _Server As KeirinJPServer.KeirinJPServer
 
     Public Sub New()
+        If Directory.Exists(DataFolder) Then Directory.Delete(DataFolder, True)
         Directory.CreateDirectory(DataFolder)
         For Each wFile In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
             File.Copy(wFile, Path.Combine(DataFolder, Path.GetFileName(wFile)))
@@ -40,7 +41,6 @@ Public Class KeirinJPStandIn
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _Server.Dispose()
-        Directory.Delete(DataFolder, True)
     End Sub
 End Class
 
@@ -60,32 +60,24 @@ Public Class KeirinJPDataAccessTests
         _StandIn = pStandIn
     End Sub
 
-    ' DBAccess and DBManager are Friend modules of the program.
-    Private Shared ReadOnly Program As Assembly = Assembly.Load("KeirinCommander2")
-
-    Private Shared Function CallModule(ByVal pModule As String, ByVal pMethod As String, ByVal ParamArray pArgs() As Object) As Object
-        Return Program.GetType("KeirinCommander2." & pModule).GetMethod(pMethod).Invoke(Nothing, pArgs)
-    End Function
-
     ''' <summary>
     ''' The program's reader of an odds string (DBAccess.GetOddsValue).
     ''' </summary>
     Private Shared Function OddsAt(ByVal pKachishiki As Integer, ByVal pKaime As String, ByVal pOddsMoji As String) As Decimal
-        Return CDec(CallModule("DBAccess", "GetOddsValue", pKachishiki, pKaime, pOddsMoji))
+        Return DBAccess.GetOddsValue(pKachishiki, pKaime, pOddsMoji)
     End Function
 
     ''' <summary>
     ''' Points DBManager at a new database folder and creates the tables, as the start does.
     ''' </summary>
     Private Sub NewDataBase()
-        Dim wFolder = Path.Combine(_StandIn.DataFolder, "DataBase" & Guid.NewGuid.ToString("N"))
-        Program.GetType("KeirinCommander2.DBManager").GetField("DataBasePath").SetValue(Nothing, wFolder)
-        CallModule("DBManager", "CheckCreateTable")
+        DBManager.DataBasePath = Path.Combine(_StandIn.DataFolder, "DataBase" & Guid.NewGuid.ToString("N"))
+        DBManager.CheckCreateTable()
     End Sub
 
     Private Shared Function Query(ByVal pSql As String) As DataTable
         Dim wTable As New DataTable
-        Using wConnection = CType(CallModule("DBManager", "GetConnectDB"), SQLiteConnection)
+        Using wConnection = DBManager.GetConnectDB()
             Using wAdapter As New SQLiteDataAdapter(pSql, wConnection)
                 wAdapter.Fill(wTable)
             End Using
@@ -181,7 +173,7 @@ Public Class KeirinJPDataAccessTests
     <Fact>
     Public Sub BangumiInfoRecordStoresTheProgrammeInTheDataBase()
         NewDataBase()
-        CallModule("DBAccess", "BangumiInfoRecord", DAY, _DataAccess.GetBangumiData(DAY, Nothing))
+        DBAccess.BangumiInfoRecord(DAY, _DataAccess.GetBangumiData(DAY, Nothing))
 
         Dim wKaisai = Query("SELECT kaijyoNo, grade, nichime, title FROM KaisaiInfo WHERE kaisaibi='20240529' ORDER BY kaijyoNo")
         Assert.Equal({"21|5|1|弥彦さつき賞", "35|4|2|平塚記念杯"}, wKaisai.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
@@ -195,10 +187,10 @@ Public Class KeirinJPDataAccessTests
     <Fact>
     Public Sub GetSaishinStoresOddsResultAndCancellationOfOneRace()
         NewDataBase()
-        CallModule("DBAccess", "BangumiInfoRecord", DAY, _DataAccess.GetBangumiData(DAY, Nothing))
+        DBAccess.BangumiInfoRecord(DAY, _DataAccess.GetBangumiData(DAY, Nothing))
 
         ' No race key given: it is looked up from the day, venue and race number.
-        CallModule("DBAccess", "GetSaishin", DAY, "21", "01", "")
+        DBAccess.GetSaishin(DAY, "21", "01", "")
         Dim wRow = Query("SELECT * FROM RaceInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='01'").Rows(0)
         Assert.Equal({"1", "0", "3-1:1160:1", "3-1-5:4140:1", "1035", "23456"},
                      {CStr(wRow("kakuteiFlg")), CStr(wRow("chushiFlg")), CStr(wRow("kekka2")), CStr(wRow("kekka6")), CStr(wRow("odds2SaishinTime")), CStr(wRow("hatsubaiHyosu2"))})
@@ -206,7 +198,7 @@ Public Class KeirinJPDataAccessTests
         Assert.Equal("1", Query("SELECT kekkaChakujyun FROM RacerInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='01' AND shaban='3'").Rows(0)(0))
 
         ' The refunded race is stored as cancelled.
-        CallModule("DBAccess", "GetSaishin", DAY, "21", "02", "R20240529-21-02")
+        DBAccess.GetSaishin(DAY, "21", "02", "R20240529-21-02")
         Assert.Equal("1", Query("SELECT chushiFlg FROM RaceInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='02'").Rows(0)(0))
     End Sub
 

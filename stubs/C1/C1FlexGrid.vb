@@ -375,7 +375,7 @@ Namespace Global.C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>The attribute from the cell's own style, else from its base style chain.</summary>
-        Private Function Attr(cell As CellStyle, base As CellStyle, key As String) As Object
+        Private Shared Function Attr(cell As CellStyle, base As CellStyle, key As String) As Object
             Dim v As Object = cell?.GetValue(key)
             While v Is Nothing AndAlso base IsNot Nothing
                 v = base.GetValue(key)
@@ -414,12 +414,7 @@ Namespace Global.C1.Win.C1FlexGrid
                 If text = "" Then Return
                 Dim align As Integer = CInt(If(Attr(cell, base, "TextAlign"), TextAlignEnum.LeftCenter))
                 Dim place() As StringAlignment = {StringAlignment.Near, StringAlignment.Center, StringAlignment.Far}
-                Using sf As New StringFormat With {.Trimming = StringTrimming.None, .LineAlignment = place(align Mod 3)}
-                    If align >= TextAlignEnum.GeneralTop Then
-                        sf.Alignment = If(TypeOf value Is String, StringAlignment.Near, StringAlignment.Far)
-                    Else
-                        sf.Alignment = place(Math.Min(align \ 3, 2))
-                    End If
+                Using sf As New StringFormat With {.Trimming = StringTrimming.None, .Alignment = place(align \ 3), .LineAlignment = place(align Mod 3)}
                     If Not CBool(If(Attr(cell, base, "WordWrap"), False)) Then sf.FormatFlags = StringFormatFlags.NoWrap
                     Dim font As Font = If(CType(Attr(cell, base, "Font"), Font), Me.Font)
                     Using br As New SolidBrush(CType(Attr(cell, base, "ForeColor"), Color))
@@ -431,7 +426,6 @@ Namespace Global.C1.Win.C1FlexGrid
 
         Private Shared Sub DrawImage(g As Graphics, img As Image, rc As Rectangle, layout As ImageAlignEnum)
             Select Case layout
-                Case ImageAlignEnum.Hide
                 Case ImageAlignEnum.Stretch
                     g.DrawImage(img, rc)
                 Case ImageAlignEnum.Tile
@@ -439,10 +433,6 @@ Namespace Global.C1.Win.C1FlexGrid
                         tb.TranslateTransform(rc.X, rc.Y)
                         g.FillRectangle(tb, rc)
                     End Using
-                Case ImageAlignEnum.Scale
-                    Dim k As Double = Math.Min(rc.Width / img.Width, rc.Height / img.Height)
-                    Dim w As Integer = CInt(img.Width * k), h As Integer = CInt(img.Height * k)
-                    g.DrawImage(img, rc.X + (rc.Width - w) \ 2, rc.Y + (rc.Height - h) \ 2, w, h)
                 Case Else
                     ' The nine positions, at the image's own size.
                     Dim a As Integer = CInt(layout)

@@ -13,11 +13,11 @@ Namespace Global.C1.Win.C1FlexGrid
     Public Enum FocusRectEnum : [None] = 0 : Light = 1 : Heavy = 2 : End Enum
     Public Enum HighLightEnum : Never = 0 : Always = 1 : WithFocus = 2 : End Enum
     ''' <summary>0-8: placed at natural size (value \ 3 = left/centre/right, value Mod 3 = top/centre/bottom).</summary>
-    Public Enum ImageAlignEnum : LeftTop = 0 : LeftCenter = 1 : LeftBottom = 2 : CenterTop = 3 : CenterCenter = 4 : CenterBottom = 5 : RightTop = 6 : RightCenter = 7 : RightBottom = 8 : Scale = 9 : Stretch = 10 : Tile = 11 : Hide = 12 : End Enum
+    Public Enum ImageAlignEnum : LeftTop = 0 : LeftCenter = 1 : LeftBottom = 2 : CenterTop = 3 : CenterCenter = 4 : CenterBottom = 5 : RightTop = 6 : RightCenter = 7 : RightBottom = 8 : Stretch = 10 : Tile = 11 : End Enum
     Public Enum ScrollFlags : [None] = 0 : DelayedScroll = 1 : End Enum
     Public Enum ShowButtonsEnum : WithFocus = 0 : Always = 1 : [None] = 2 : AlwaysNone = 2 : End Enum
-    ''' <summary>Same layout as ImageAlignEnum; General* put numbers right and other values left.</summary>
-    Public Enum TextAlignEnum : LeftTop = 0 : LeftCenter = 1 : LeftBottom = 2 : CenterTop = 3 : CenterCenter = 4 : CenterBottom = 5 : RightTop = 6 : RightCenter = 7 : RightBottom = 8 : GeneralTop = 9 : GeneralCenter = 10 : GeneralBottom = 11 : End Enum
+    ''' <summary>Same layout as ImageAlignEnum's nine positions.</summary>
+    Public Enum TextAlignEnum : LeftTop = 0 : LeftCenter = 1 : LeftBottom = 2 : CenterTop = 3 : CenterCenter = 4 : CenterBottom = 5 : RightTop = 6 : RightCenter = 7 : RightBottom = 8 : End Enum
     Public Enum TextDirectionEnum : Normal = 0 : Up = 1 : Down = 2 : End Enum
     Public Enum TextEffectEnum : Flat = 0 : Raised = 1 : Inset = 2 : End Enum
 End Namespace

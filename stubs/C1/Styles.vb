@@ -116,7 +116,7 @@ Namespace Global.C1.Win.C1FlexGrid
             End Set
         End Property
 
-        ''' <summary>Stretch, Tile, Scale, Hide, or one of the nine positions at natural size.</summary>
+        ''' <summary>Stretch, Tile, or one of the nine positions at natural size.</summary>
         Public Property BackgroundImageLayout As ImageAlignEnum
             Get
                 Return CType(If(GetValue("BackgroundImageLayout"), ImageAlignEnum.CenterCenter), ImageAlignEnum)
