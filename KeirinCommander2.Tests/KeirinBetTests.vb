@@ -216,6 +216,7 @@ Public Class KeirinBetTests
                          Query("SELECT CAST(konyuKai AS INTEGER) || ' ' || CAST(noId AS INTEGER) || ' ' || kaime || ' ' || CAST(toshikin AS INTEGER) FROM KonyuRireki" & RACE & " ORDER BY konyuKai, noId").Concat(
                          Query("SELECT 'ShushiHyo ' || COUNT(*) || ' ' || CAST(SUM(toshiKin) AS INTEGER) || ' ' || CAST(SUM(rieki) AS INTEGER) FROM ShushiHyo" & RACE)))
         Finally
+            IO.Directory.Delete(DBManager.DataBasePath, True)
             DBManager.DataBasePath = wPath
         End Try
     End Sub

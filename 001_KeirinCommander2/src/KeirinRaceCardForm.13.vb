@@ -47,7 +47,7 @@ Partial Friend Class KeirinRaceCardForm
                 Else
 
                     '複数選択処理
-                    If C1FlexGridType1OddsHyo.Item(my, mx).ToString = "□" Then
+                    If C1FlexGridType1OddsHyo.Item(my, 7).ToString = "□" Then
                         ' Range selection walks upward from the clicked row, including that row,
                         ' and marks each row until it reaches one that is already selected. If
                         ' there is none, it marks every row up to index 1.

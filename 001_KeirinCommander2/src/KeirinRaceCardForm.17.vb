@@ -42,12 +42,14 @@ Partial Friend Class KeirinRaceCardForm
 
                 '出走表成績取得
                 _ShussoHyo = GetShussoHyo(_Kaisaibi, _KaijyoNo, _RaceNo)
+                CalcKyosoTokutenMaxMin()
 
                 Dim pWork() As KeirinCom.KeirinJPDataAccess.RacerInfoStruct
                 ' The merge sort needs a work buffer of the same size. It sorts from index 1
                 ' because slot 0 is unused.
                 ReDim pWork(UBound(_ShussoHyo))
                 ShussohyoMergeSort1(_SORT_COL, _ShussoHyo, pWork, 1, UBound(_ShussoHyo))
+                SetNarabiYoso()
 
                 For i As Integer = 1 To 3
                     SetShussoHyo(i)

@@ -63,9 +63,9 @@ Partial Class ShikinHaibunForm
         '
         Me.ComboBoxKin1.Font = New System.Drawing.Font("游ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.ComboBoxKin1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBoxKin1.Location = New System.Drawing.Point(180, 37)
+        Me.ComboBoxKin1.Location = New System.Drawing.Point(160, 37)
         Me.ComboBoxKin1.Name = "ComboBoxKin1"
-        Me.ComboBoxKin1.Size = New System.Drawing.Size(120, 24)
+        Me.ComboBoxKin1.Size = New System.Drawing.Size(140, 24)
         Me.ComboBoxKin1.TabIndex = 2
         '
         'RdoShikinHaibun2
@@ -93,9 +93,9 @@ Partial Class ShikinHaibunForm
         Me.NumericUpDownKin2Sonkin.Increment = New Decimal(New Integer() {100, 0, 0, 0})
         Me.NumericUpDownKin2Sonkin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumericUpDownKin2Sonkin.ThousandsSeparator = True
-        Me.NumericUpDownKin2Sonkin.Location = New System.Drawing.Point(180, 99)
+        Me.NumericUpDownKin2Sonkin.Location = New System.Drawing.Point(160, 99)
         Me.NumericUpDownKin2Sonkin.Name = "NumericUpDownKin2Sonkin"
-        Me.NumericUpDownKin2Sonkin.Size = New System.Drawing.Size(120, 24)
+        Me.NumericUpDownKin2Sonkin.Size = New System.Drawing.Size(140, 24)
         Me.NumericUpDownKin2Sonkin.TabIndex = 5
         '
         'LblKin2
@@ -114,9 +114,9 @@ Partial Class ShikinHaibunForm
         Me.NumericUpDownKin2.Increment = New Decimal(New Integer() {100, 0, 0, 0})
         Me.NumericUpDownKin2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumericUpDownKin2.ThousandsSeparator = True
-        Me.NumericUpDownKin2.Location = New System.Drawing.Point(180, 129)
+        Me.NumericUpDownKin2.Location = New System.Drawing.Point(160, 129)
         Me.NumericUpDownKin2.Name = "NumericUpDownKin2"
-        Me.NumericUpDownKin2.Size = New System.Drawing.Size(120, 24)
+        Me.NumericUpDownKin2.Size = New System.Drawing.Size(140, 24)
         Me.NumericUpDownKin2.TabIndex = 7
         '
         'RdoShikinHaibun3
@@ -144,9 +144,9 @@ Partial Class ShikinHaibunForm
         Me.NumericUpDownKin3.Increment = New Decimal(New Integer() {100, 0, 0, 0})
         Me.NumericUpDownKin3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumericUpDownKin3.ThousandsSeparator = True
-        Me.NumericUpDownKin3.Location = New System.Drawing.Point(180, 191)
+        Me.NumericUpDownKin3.Location = New System.Drawing.Point(160, 191)
         Me.NumericUpDownKin3.Name = "NumericUpDownKin3"
-        Me.NumericUpDownKin3.Size = New System.Drawing.Size(120, 24)
+        Me.NumericUpDownKin3.Size = New System.Drawing.Size(140, 24)
         Me.NumericUpDownKin3.TabIndex = 10
         '
         'BtnOK

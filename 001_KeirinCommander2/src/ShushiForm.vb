@@ -1,5 +1,4 @@
 Imports System.Data.SQLite
-Imports C1.Win.C1FlexGrid
 
 ''' <summary>
 ''' 収支表。購入したレース（ShushiHyo）を新しい順に一覧し、払戻は購入履歴とレース結果から集計し直す。
