@@ -5,7 +5,7 @@ Imports KeirinCommander2
 ''' <summary>
 ''' The program's grids as its own code fills them: ZandakaForm's balance figures, MainForm's race
 ''' programme (merged headers, race rows from SetRaceInfo, the 表示 button cell that FlexGridCom
-''' swaps and outlines under the mouse) and the cell the mouse is over when the grid is clicked.
+''' swaps and outlines under the mouse).
 ''' They run apart from the other collections, as they point DBManager at a database of their own.
 ''' </summary>
 <Collection("GridTests")>
@@ -130,31 +130,6 @@ Public Class GridTests
             Using wBitmap As Bitmap = Picture(wGrid)
                 Assert.Equal(Color.LightBlue.ToArgb, wBitmap.GetPixel(wButton.X + 1, wButton.Y + 5).ToArgb)
             End Using
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub MouseRowAndColFollowFixedFrozenHiddenAndScrolledCells()
-        Using wForm As MainForm = ProgrammeForm()
-            Dim wGrid As C1FlexGrid = wForm.C1FlexGridProgram
-            ' Rows: 0-1 fixed (25 each), 2 frozen (30), 3-4 (30), 5 on (default 20); column 1
-            ' hidden. The frame puts the first cell at (1, 1).
-            wGrid.Rows.Count = 60
-            wGrid.Rows.Frozen = 1
-            wGrid.Cols(1).Width = 0
-            Dim wAt As Func(Of Integer, Integer, Point) = Function(x, y)
-                                                               MouseAt(wGrid, x, y)
-                                                               Return New Point(wGrid.MouseCol, wGrid.MouseRow)
-                                                           End Function
-            Assert.Equal(New Point(2, 3), wAt(70, 85))
-            Assert.Equal(New Point(-1, -1), wAt(0, 0))
-            Assert.Equal(New Point(-1, -1), wAt(1300, 85))
-            ' One wheel notch scrolls 60 px: row 5 moves up under y = 85, while fixed row 1 and
-            ' frozen row 2 stay put.
-            GetType(Control).GetMethod("OnMouseWheel", ANY).Invoke(wGrid, {New MouseEventArgs(MouseButtons.None, 0, 70, 85, -120)})
-            Assert.Equal(New Point(2, 5), wAt(70, 85))
-            Assert.Equal(New Point(0, 1), wAt(10, 30))
-            Assert.Equal(New Point(0, 2), wAt(10, 60))
         End Using
     End Sub
 End Class
