@@ -296,20 +296,6 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub SelectPeriodFormRefusesFromAfterTo()
-        Using f As New SelectPeriodForm("20240530", "20240529")
-            f.Show()
-            Dim wDialogs As New Dialogs()
-            Using wDialogs
-                f.BtnOK.PerformClick()
-            End Using
-            Assert.Equal({"開始日は終了日以前の日付を指定してください。"}, wDialogs.Shown)
-            Assert.NotEqual(DialogResult.OK, f.DialogResult)
-            Assert.True(f.Visible)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub SeisanFormRefusesWhenLoginDataIsNotSet()
         RegistryCom.SaveCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "3")
         RegistryCom.SaveCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginId3", "user3")

@@ -3,9 +3,8 @@
 #   bash stubs/start.sh
 # Builds the program and the stand-ins when they are not built yet, starts the licence server
 # stand-in (http://127.0.0.1:8812/, always refuses) and the racing site stand-in
-# (http://127.0.0.1:8811/pc/json, the day 2024-05-29), an X display (Xvfb :99) when there is none,
-# and puts stubs/bin (the browser stand-in, xdg-open) first on PATH. The stand-ins stop when the
-# program ends.
+# (http://127.0.0.1:8811/pc/json, the day 2024-05-29) and an X display (Xvfb :99) when there is
+# none. The stand-ins stop when the program ends.
 set -e
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
 APP="$ROOT/001_KeirinCommander2/src/bin/Debug/net48/KeirinCommander2.exe"
@@ -34,7 +33,6 @@ mono "$JP" &
 PIDS+=($!)
 sleep 1
 
-export PATH="$ROOT/stubs/bin:$PATH"
 export MONO_IOMAP=all
 cd "$(dirname "$APP")"
 mono KeirinCommander2.exe "$@"

@@ -34,11 +34,6 @@ Friend Class SelectPeriodForm
 
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
         Try
-            ' 取込は開始日から1日ずつ進むので、開始日が終了日より後の期間は受け付けない
-            If GetDateFrom() > GetDateTo() Then
-                MessageBox.Show(Me, "開始日は終了日以前の日付を指定してください。", APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Exit Sub
-            End If
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception

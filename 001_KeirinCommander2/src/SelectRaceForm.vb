@@ -86,14 +86,6 @@ Friend Class SelectRaceForm
         End Try
     End Sub
 
-    Private Sub ListBoxRace_DoubleClick(sender As Object, e As EventArgs) Handles ListBoxRace.DoubleClick
-        Try
-            If ListBoxRace.SelectedIndex >= 0 Then BtnOK.PerformClick()
-        Catch ex As Exception
-            ExceptionProcess(ex)
-        End Try
-    End Sub
-
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
         Try
             If ComboBoxKaijyo.SelectedIndex < 0 OrElse ListBoxRace.SelectedIndex < 0 Then

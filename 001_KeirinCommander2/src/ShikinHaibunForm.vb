@@ -81,10 +81,6 @@ Friend Class ShikinHaibunForm
 
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
         Try
-            If RdoShikinHaibun3.Checked AndAlso NumericUpDownKin3.Value Mod 100 <> 0 Then
-                MessageBox.Show(Me, "１００円単位で金額を入力してください。", APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Exit Sub
-            End If
             SaveReg()
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()

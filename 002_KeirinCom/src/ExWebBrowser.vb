@@ -42,16 +42,8 @@ Public Class ExWebBrowser
 End Class
 
 ''' <summary>
-''' DWebBrowserEvents2.NewWindow2 の引数。ppDisp に新しいウィンドウのブラウザを入れ、Cancel で開くのを止める。
+''' DWebBrowserEvents2.NewWindow2 の引数。Cancel で開くのを止める。
 ''' </summary>
 Public Class WebBrowserNewWindow2EventArgs
     Inherits CancelEventArgs
-
-    Public Property PPDisp As Object
-
-    Public Sub New(ByVal ppDisp As Object, ByVal cancel As Boolean)
-        MyBase.New(cancel)
-        Me.PPDisp = ppDisp
-    End Sub
-
 End Class
