@@ -51,41 +51,14 @@ Public Class KaimeCom
     '''       5:購入金額の降順 10:払戻金の降順。同じ値は勝式・買い目順。その他はそのままの写し。
     ''' </summary>
     Public Function GetSortKaime(ByVal pSort As Integer, ByVal pKaime() As KaimeStruct) As KaimeStruct()
-        Dim sortData() As KaimeStruct = CType(pKaime.Clone, KaimeStruct())
         Select Case pSort
             Case 1, 2, 3, 4, 5, 10
-                Dim tmp(UBound(sortData)) As KaimeStruct
-                KaimeMergeSort(pSort, sortData, tmp, 1, UBound(sortData))
+                ' 0 番はそのまま。OrderBy は安定ソートなので、同じキーの順は変えない。
+                Dim wComparer As IComparer(Of KaimeStruct) = Comparer(Of KaimeStruct).Create(Function(pA, pB) KaimeCompare(pSort, pA, pB))
+                Return pKaime.Take(1).Concat(pKaime.Skip(1).OrderBy(Function(k) k, wComparer)).ToArray()
         End Select
-        Return sortData
+        Return CType(pKaime.Clone, KaimeStruct())
     End Function
-
-    '-------------------------------------------------------------------------------------------------
-    ' Detail    : マージソート処理（同じキーの順は変えない）
-    '-------------------------------------------------------------------------------------------------
-    Private Sub KaimeMergeSort(ByVal pSort As Integer, ByRef pData() As KaimeStruct, ByRef pTmp() As KaimeStruct,
-                               ByVal pStart As Integer, ByVal pEnd As Integer)
-        If pStart >= pEnd Then Return
-
-        Dim iCenter As Integer = (pStart + pEnd) \ 2
-        KaimeMergeSort(pSort, pData, pTmp, pStart, iCenter)
-        KaimeMergeSort(pSort, pData, pTmp, iCenter + 1, pEnd)
-
-        Dim i As Integer = pStart
-        Dim j As Integer = iCenter + 1
-        For k As Integer = pStart To pEnd
-            If j > pEnd OrElse (i <= iCenter AndAlso KaimeCompare(pSort, pData(i), pData(j)) <= 0) Then
-                pTmp(k) = pData(i)
-                i += 1
-            Else
-                pTmp(k) = pData(j)
-                j += 1
-            End If
-        Next
-        For k As Integer = pStart To pEnd
-            pData(k) = pTmp(k)
-        Next
-    End Sub
 
     Private Function KaimeCompare(ByVal pSort As Integer, ByVal pA As KaimeStruct, ByVal pB As KaimeStruct) As Integer
         Dim rtn As Integer = 0
