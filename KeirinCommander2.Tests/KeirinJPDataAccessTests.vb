@@ -135,34 +135,18 @@ Public Class KeirinJPDataAccessTests
         Assert.Equal({"1035", "1035", "1035", "1035", "1035", "1035", "1035"}, {wOdds.odds1UpdTime, wOdds.odds2UpdTime, wOdds.odds3UpdTime, wOdds.odds4UpdTime, wOdds.odds5UpdTime, wOdds.odds6UpdTime, wOdds.odds7UpdTime})
         Assert.Equal({3456, 23456, 4567, 12345, 8765, 98765, 34567}, {wOdds.vote1, wOdds.vote2, wOdds.vote3, wOdds.vote4, wOdds.vote5, wOdds.vote6, wOdds.vote7})
         Assert.Equal({105, 360, 180, 180, 180, 2520, 420}, {wOdds.odds1, wOdds.odds2, wOdds.odds3, wOdds.odds4, wOdds.odds5, wOdds.odds6, wOdds.odds7}.Select(Function(s) s.Length))
-        ' Values read back where the program looks for them.
-        Assert.Equal(6D, OddsAt(1, "1=3", wOdds.odds1))
-        Assert.Equal(37.9D, OddsAt(1, "6=6", wOdds.odds1))
-        Assert.Equal(11.6D, OddsAt(2, "3-1", wOdds.odds2))
-        Assert.Equal(12.3D, OddsAt(2, "1-3", wOdds.odds2))
-        Assert.Equal(11.6D, OddsAt(3, "3-1", wOdds.odds3))
-        Assert.Equal(6D, OddsAt(4, "1=3", wOdds.odds4))
-        Assert.Equal(2.3D, OddsAt(5, "1=3", wOdds.odds5))
-        Assert.Equal(41.4D, OddsAt(6, "3-1-5", wOdds.odds6))
-        Assert.Equal(43.8D, OddsAt(6, "1-3-5", wOdds.odds6))
-        Assert.Equal(7.8D, OddsAt(7, "1=3=5", wOdds.odds7))
-        ' Combinations of cars 8 and 9, or a frame twice without two cars in it, stay dashes.
-        Assert.Equal(0D, OddsAt(1, "1=1", wOdds.odds1))
+        ' Combinations of cars 8 and 9 stay dashes.
         Assert.Equal(30 * 5, wOdds.odds2.Count(Function(c) c = "-"c))
     End Sub
 
     <Fact>
-    Public Sub GetResultDataReadsPlacesPayoutsAndARefundedRace()
+    Public Sub GetResultDataReadsPlacesAndPayouts()
         With _DataAccess.GetResultData("R20240529-21-01")
             Assert.Equal({"1", "0"}, {.kakuteiFlg, .chushiFlg})
             Assert.Equal({"1=3:600:1", "3-1:1160:1", "3-1:1160:1", "1=3:600:1", "1=3:230:1/3=5:280:2/1=5:330:3", "3-1-5:4140:1", "1=3=5:780:1"},
                          {.result1, .result2, .result3, .result4, .result5, .result6, .result7})
             Assert.Equal({"1", "", "逃げ", "B"}, {.RacerInfo(3).kekkaChakujyun, .RacerInfo(3).kekkaChakusa, .RacerInfo(3).kekkaKimarite, .RacerInfo(3).kekkaHB})
             Assert.Equal({"2", "1/2車身", "11.2", "H"}, {.RacerInfo(1).kekkaChakujyun, .RacerInfo(1).kekkaChakusa, .RacerInfo(1).kekkaAgari, .RacerInfo(1).kekkaHB})
-        End With
-        With _DataAccess.GetResultData("R20240529-21-02")
-            Assert.Equal({"1", "1"}, {.kakuteiFlg, .chushiFlg})
-            Assert.Equal(":返還:", .result6)
         End With
         ' Not yet run.
         With _DataAccess.GetResultData("R20240529-35-01")

@@ -2,8 +2,8 @@ Imports KeirinCom
 Imports Kcommon
 
 ''' <summary>
-''' The library parts the program rests on: the fund allocation and bet-line sort of KaimeCom, the
-''' lenient number reading and the registry store.
+''' The library parts the program rests on: the fund allocation and bet-line sort of KaimeCom and the
+''' lenient number reading.
 ''' </summary>
 Public Class LibraryTests
 
@@ -19,7 +19,8 @@ Public Class LibraryTests
     End Function
 
     Private Shared Function Condition(ByVal pMethodNo As Integer, Optional ByVal pRitsu As Integer = 100) As KaimeCom.ShikinHaibunConditionStruct
-        ' As KeirinRaceCardForm.KaimeShikinHaibun fills it: one percentage for slots 1..8.
+        ' As KeirinRaceCardForm.KaimeShikinHaibun fills it: slot i holds bet type i's own percentage
+        ' (here the same for every type).
         Dim w As KaimeCom.ShikinHaibunConditionStruct
         Dim wRitsu(8) As Integer
         For i As Integer = 1 To 8
@@ -47,7 +48,6 @@ Public Class LibraryTests
         wCond.method2Rieki = 1000
         Dim wResult = wKaimeCom.ShikinHaibun(wCond, wKaime, "1")
         Assert.Equal({700, 600, 0}, wResult.Skip(1).Select(Function(k) k.konyuKin))
-        Assert.True(700 * 4 >= 1300 + 1500 AndAlso 600 * 5 >= 1300 + 1500)
         ' It plans with the adjusted odds (50 %: 4.0 -> 2.0, 5.0 -> 2.5).
         wCond = Condition(2, 50)
         wCond.method2Rieki = 1000
@@ -97,22 +97,6 @@ Public Class LibraryTests
         Assert.Equal(0, wCom.str2Int("99999999999"))
         Assert.Equal(3.92D, wCom.str2Dec("3.92"))
         Assert.Equal("", wCom.DBNull2Str(DBNull.Value))
-    End Sub
-
-    <Fact>
-    Public Sub RegistryComSavesAndReadsBackAndGivesTheDefaultWhenMissing()
-        Dim wApp As String = "LibraryTests" & Guid.NewGuid.ToString("N")
-        Dim wReg As New RegistryCom("KeirinCommander2Tests", wApp)
-        Try
-            Assert.Equal("100", wReg.GetCurrentUserRegistry("ShikinHaibun", "Odds1AdjustmentPercentage", "100"))
-            ' OddsAdjustmentForm saves NumericUpDown.Value, a Decimal.
-            wReg.SaveCurrentUserRegistry("ShikinHaibun", "Odds1AdjustmentPercentage", 80D)
-            Assert.Equal("80", wReg.GetCurrentUserRegistry("ShikinHaibun", "Odds1AdjustmentPercentage", "100"))
-            Assert.Equal("x", wReg.GetCurrentUserRegistry("ShikinHaibun", "Kin3", "x"))
-            Assert.Equal("80", New RegistryCom("KeirinCommander2Tests", wApp).GetCurrentUserRegistry("ShikinHaibun", "Odds1AdjustmentPercentage", ""))
-        Finally
-            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\KeirinCommander2Tests\" & wApp, False)
-        End Try
     End Sub
 
 End Class

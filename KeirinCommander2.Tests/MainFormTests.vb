@@ -1,3 +1,4 @@
+Imports System.Configuration
 Imports System.Reflection
 Imports System.Data.SQLite
 Imports KeirinCommander2
@@ -318,7 +319,8 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub StartFormEndsWhenTheLicenceIsRefused()
-        Using f As New AppInitForm
+        Using wLicense As New LicenseServer.LicenseServer(ConfigurationManager.AppSettings("CommanderLicenseUrl")), f As New AppInitForm
+            wLicense.Start()
             Dim wDialogs As New Dialogs()
             Using wDialogs
                 f.Show()
@@ -330,6 +332,7 @@ Public Class MainFormTests
                 f.BtnAuth.PerformClick()
             End Using
             Assert.Single(wDialogs.Shown)
+            Assert.Equal("ユーザーID、シリアルNo.、または端末の登録情報が一致しません。", wDialogs.Shown(0))
             Assert.False(f.Visible)
             Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(x) TypeOf x Is MainForm)
         End Using

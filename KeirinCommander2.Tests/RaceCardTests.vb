@@ -121,9 +121,13 @@ Public Class RaceCardTests
         Return DirectCast(Field(pCard, "_Odds"), KeirinCom.OddsCom.OddsStruct())
     End Function
 
-    Private Shared Sub Sql(ByVal pSql As String)
+    ''' <summary>Runs pSql with pValues bound as @p0, @p1, ...</summary>
+    Private Shared Sub Sql(ByVal pSql As String, ByVal ParamArray pValues() As Object)
         Using wConn = DBManager.GetConnectDB(), wCmd = wConn.CreateCommand()
             wCmd.CommandText = pSql
+            For i As Integer = 0 To pValues.Length - 1
+                wCmd.Parameters.AddWithValue("@p" & i, pValues(i))
+            Next
             wCmd.ExecuteNonQuery()
         End Using
     End Sub
@@ -530,10 +534,10 @@ Public Class RaceCardTests
             ({"0", "3-1-5:4140"}, {"3-1-5", "100"}, 100, 0)}
         For r As Integer = 0 To wCases.Length - 1
             Dim wRace As String = (r + 1).ToString("00")
-            Sql("INSERT OR REPLACE INTO RaceInfo (kaisaibi, kaijyoNo, raceNo, encPrmR, raceName, denwashimekiri, shussoTime, kakuteiFlg, kekka6) VALUES ('20000101', '01', '" & wRace & "', '', '', '1000', '1005', '" & wCases(r).Item1(0) & "', '" & wCases(r).Item1(1) & "')")
-            Sql("DELETE FROM KonyuRireki WHERE kaisaibi='20000101' AND raceNo='" & wRace & "'")
+            Sql("INSERT OR REPLACE INTO RaceInfo (kaisaibi, kaijyoNo, raceNo, encPrmR, raceName, denwashimekiri, shussoTime, kakuteiFlg, kekka6) VALUES ('20000101', '01', @p0, '', '', '1000', '1005', @p1, @p2)", wRace, wCases(r).Item1(0), wCases(r).Item1(1))
+            Sql("DELETE FROM KonyuRireki WHERE kaisaibi='20000101' AND raceNo=@p0", wRace)
             For b As Integer = 0 To wCases(r).Item2.Length - 1 Step 2
-                Sql("INSERT INTO KonyuRireki (kaisaibi, kaijyoNo, raceNo, konyuKai, noId, kachishiki, kaime, toshikin, torokuNichiji) VALUES ('20000101', '01', '" & wRace & "', 1, " & b & ", '6', '" & wCases(r).Item2(b) & "', " & wCases(r).Item2(b + 1) & ", '')")
+                Sql("INSERT INTO KonyuRireki (kaisaibi, kaijyoNo, raceNo, konyuKai, noId, kachishiki, kaime, toshikin, torokuNichiji) VALUES ('20000101', '01', @p0, 1, @p1, '6', @p2, @p3, '')", wRace, b, wCases(r).Item2(b), CInt(wCases(r).Item2(b + 1)))
             Next
             Dim wToshikin, wHaraimodoshi As Integer
             Using wConn = DBManager.GetConnectDB()

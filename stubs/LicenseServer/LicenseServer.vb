@@ -51,9 +51,14 @@ Public Class LicenseServer
             wText = "Method Not Allowed"
             Console.WriteLine("{0} {1} -> 405", pContext.Request.HttpMethod, pContext.Request.Url.PathAndQuery)
         Else
-            Dim wForm As Specialized.NameValueCollection
+            ' Parsed here, not by System.Web, whose HttpUtility swaps the configuration system of the
+            ' process it runs in (the tests run this stand-in in theirs).
+            Dim wForm As New Specialized.NameValueCollection
             Using wReader As New StreamReader(pContext.Request.InputStream, Encoding.UTF8)
-                wForm = Web.HttpUtility.ParseQueryString(wReader.ReadToEnd())
+                For Each wPair In wReader.ReadToEnd().Split("&"c)
+                    Dim wParts = wPair.Replace("+", " ").Split({"="c}, 2)
+                    wForm.Add(Uri.UnescapeDataString(wParts(0)), If(wParts.Length > 1, Uri.UnescapeDataString(wParts(1)), ""))
+                Next
             End Using
             ' No user is registered here, so every user ID is unknown.
             wText = "NOT_FOUND"
