@@ -61,13 +61,6 @@ Public Class KeirinJPDataAccessTests
     End Sub
 
     ''' <summary>
-    ''' The program's reader of an odds string (DBAccess.GetOddsValue).
-    ''' </summary>
-    Private Shared Function OddsAt(ByVal pKachishiki As Integer, ByVal pKaime As String, ByVal pOddsMoji As String) As Decimal
-        Return DBAccess.GetOddsValue(pKachishiki, pKaime, pOddsMoji)
-    End Function
-
-    ''' <summary>
     ''' Points DBManager at a new database folder and creates the tables, as the start does.
     ''' </summary>
     Private Sub NewDataBase()
@@ -178,7 +171,7 @@ Public Class KeirinJPDataAccessTests
         Dim wRow = Query("SELECT * FROM RaceInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='01'").Rows(0)
         Assert.Equal({"1", "0", "3-1:1160:1", "3-1-5:4140:1", "1035", "23456"},
                      {CStr(wRow("kakuteiFlg")), CStr(wRow("chushiFlg")), CStr(wRow("kekka2")), CStr(wRow("kekka6")), CStr(wRow("odds2SaishinTime")), CStr(wRow("hatsubaiHyosu2"))})
-        Assert.Equal(11.6D, OddsAt(2, "3-1", CStr(wRow("odds2Saishin"))))
+        Assert.Equal(11.6D, DBAccess.GetOddsValue(2, "3-1", CStr(wRow("odds2Saishin"))))
         Assert.Equal("1", Query("SELECT kekkaChakujyun FROM RacerInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='01' AND shaban='3'").Rows(0)(0))
 
         ' The refunded race is stored as cancelled.
