@@ -159,6 +159,12 @@ Public Class KeirinJPDataAccessTests
                      wRace.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
         Assert.Equal(28L, Query("SELECT COUNT(*) FROM RacerInfo WHERE kaisaibi='20240529'").Rows(0)(0))
         Assert.Equal("高橋 悠真", Query("SELECT shiMei FROM RacerInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='01' AND shaban='3'").Rows(0)(0))
+
+        ' Reloaded with race 21-02's slot now empty: its stored row goes.
+        Dim wReloaded = _DataAccess.GetBangumiData(DAY, Nothing)
+        wReloaded(Array.FindIndex(wReloaded, Function(b) b.kaijyoNo = "21")).raceInfo(2).raceNo = ""
+        DBAccess.BangumiInfoRecord(DAY, wReloaded)
+        Assert.Equal(0L, Query("SELECT COUNT(*) FROM RaceInfo WHERE kaisaibi='20240529' AND kaijyoNo='21' AND raceNo='02'").Rows(0)(0))
     End Sub
 
     <Fact>

@@ -200,7 +200,7 @@ Module DBAccess
                                                     cmd.Parameters.Clear()
                                                     cmd.Parameters.AddWithValue("@kaisaibi", pKaisaibi)
                                                     cmd.Parameters.AddWithValue("@kaijyoNo", pBangumiInfo(kaijyoCnt).kaijyoNo)
-                                                    cmd.Parameters.AddWithValue("@raceNo", pBangumiInfo(kaijyoCnt).raceInfo(raceCnt).raceNo)
+                                                    cmd.Parameters.AddWithValue("@raceNo", raceCnt.ToString.PadLeft(2, "0"c))
                                                     cmd.ExecuteNonQuery()
                                                 Else
                                                     sql.Clear()
