@@ -137,6 +137,7 @@ Module FlexGridCom
                 e.Graphics.DrawLine(_Pen, rect.Left + _Width, rect.Bottom - _Width2, rect.Right - _Width2, rect.Bottom - _Width2)
                 e.Graphics.DrawLine(_Pen, rect.Left + _Width, rect.Top + _Width, rect.Left + _Width, rect.Bottom - _Width2)
                 e.Graphics.DrawLine(_Pen, rect.Right - _Width2, rect.Top + _Width, rect.Right - _Width2, rect.Bottom - _Width2)
+                _Pen.Dispose()
 
             ElseIf _CellStyle.Name.Equals("Big.NormalBtn") OrElse _CellStyle.Name.Equals("Big.FocusBtn") Then
                 e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.All)
@@ -154,6 +155,7 @@ Module FlexGridCom
                 e.Graphics.DrawLine(_Pen, rect.Left + _Width, rect.Bottom - _Width2, rect.Right - _Width2, rect.Bottom - _Width2)
                 e.Graphics.DrawLine(_Pen, rect.Left + _Width, rect.Top + _Width, rect.Left + _Width, rect.Bottom - _Width2)
                 e.Graphics.DrawLine(_Pen, rect.Right - _Width2, rect.Top + _Width, rect.Right - _Width2, rect.Bottom - _Width2)
+                _Pen.Dispose()
             End If
         End If
     End Sub
@@ -287,7 +289,7 @@ Module FlexGridCom
                     .Font = New Drawing.Font(FONT_FAMILY, FONT_SIZE, FONT_STYLE)
                 End With
             Next
-            For _iCnt As Integer = 0 To UBound(CELL_STYLE_COLOR, 1) Step +1
+            For _iCnt As Integer = 1 To UBound(CELL_STYLE_COLOR, 1) Step +1
 
                 _CellStyle = pC1FlexGrid.Styles.Add("Output.Right." & CELL_STYLE_COLOR(_iCnt, 0) & "." & CELL_STYLE_COLOR(_iCnt, 1))
                 With _CellStyle
