@@ -113,6 +113,8 @@ Public Class KaimeAddFormTests
         Assert.Equal({"２車単 1-3 12.3", "２車単 1-5 19.3"}, Expand(wSet, Function(f) f.BtnF1Tenkai2RT))
         Assert.Equal({"３連単 1-3-5 43.8", "３連単 1-3-7 51.1", "３連単 1-5-7 93.2"}, Expand(wSet, Function(f) f.BtnF1Tenkai3RT))
         Assert.Equal({"３連複 1=3=5 7.8", "３連複 1=3=7 9.4", "３連複 1=5=7 16.9"}, Expand(wSet, Function(f) f.BtnF1Tenkai3RF))
+        ' 1着 {1,3}, 2着 {1,3}, 3着 {5}: 1-3-5 and 3-1-5 are one trio line.
+        Assert.Equal({"３連複 1=3=5 7.8"}, Expand(Sub(f) Tick(f.ChkF1Chaku1ShaNo1, f.ChkF1Chaku1ShaNo3, f.ChkF1Chaku2ShaNo1, f.ChkF1Chaku2ShaNo3, f.ChkF1Chaku3ShaNo5), Function(f) f.BtnF1Tenkai3RF))
     End Sub
 
     <Fact>

@@ -817,8 +817,9 @@ Partial Friend Class KaimeAddForm
             '対象の買い目の数分だけ配列を再定義する
             ReDim Me._Addkaime(intK)
 
-            ' This pass must mirror the counting pass exactly, because the array was sized from
-            ' its count. Label sorting happens only here and does not change the number of rows.
+            ' This pass applies the same tests as the counting pass, so that count is an upper
+            ' bound. Rows whose sorted label repeats an earlier one are skipped, and the array is
+            ' trimmed to the rows written after this pass.
             intK = 0
             For intI = 1 To mKeirinInvestorPE.KeirinInfo.GetMaxKyosoSu()                        '一着に指定された競走車毎の処理
                 If aryCHK1F1(intI) = "1" Then
@@ -830,12 +831,10 @@ Partial Friend Class KaimeAddForm
 
                                     If intL <> intI And intL <> intJ Then
                                         If aryCHK3F1(intL) = "1" Then
-                                            ' Every ordered pick writes its own row, even when its
-                                            ' trio label repeats an earlier one. With first {1,2},
-                                            ' second {1,2} and third {3}, both 1-2-3 and 2-1-3
-                                            ' become "1=2=3", so two rows carry that label.
-                                            ' Nothing here merges them.
-                                            intK = intK + 1
+                                            ' An ordered pick whose trio label repeats an earlier
+                                            ' one writes no row. With first {1,2}, second {1,2}
+                                            ' and third {3}, both 1-2-3 and 2-1-3 become "1=2=3",
+                                            ' so only one row carries that label.
 
                                             ' Trio labels list the three riders in ascending order
                                             ' joined by "=". So picking 3, 1 and 2 in the three
@@ -857,6 +856,13 @@ Partial Friend Class KaimeAddForm
                                                 strKaime = ""
                                             End If
 
+                                            Dim blnDup As Boolean = False
+                                            For intM As Integer = 1 To intK
+                                                If Me._Addkaime(intM).kaime = strKaime Then blnDup = True
+                                            Next intM
+                                            If blnDup Then Continue For
+                                            intK = intK + 1
+
                                             '買い目の設定
                                             Me._Addkaime(intK).kachishiki = 7      '馬券式をセット
                                             Me._Addkaime(intK).kachishikiMoji = _
@@ -877,6 +883,8 @@ Partial Friend Class KaimeAddForm
                     Next intJ
                 End If
             Next intI
+
+            ReDim Preserve Me._Addkaime(intK)
 
             ' UBound 0 means no three different riders could be drawn from the ticks, as in the
             ' trifecta method.
