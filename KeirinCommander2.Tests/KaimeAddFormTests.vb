@@ -121,6 +121,9 @@ Public Class KaimeAddFormTests
     Public Sub K5_FormationTwoJoinsTheAxisToEachPairOfPartnersInAscendingOrder()
         Assert.Equal({"３連複 1=3=5 7.8", "３連複 1=3=7 9.4", "３連複 3=5=7 12.9"},
                      Expand(Sub(f) Tick(f.ChkF2Chaku1ShaNo3, f.ChkF2Chaku2ShaNo1, f.ChkF2Chaku2ShaNo5, f.ChkF2Chaku2ShaNo7), Function(f) f.BtnF2Tenkai3RF))
+        ' Axes {1,3} with partners {1,3,5}: 1=3=5 comes once, not once per axis.
+        Assert.Equal({"３連複 1=3=5 7.8"},
+                     Expand(Sub(f) Tick(f.ChkF2Chaku1ShaNo1, f.ChkF2Chaku1ShaNo3, f.ChkF2Chaku2ShaNo1, f.ChkF2Chaku2ShaNo3, f.ChkF2Chaku2ShaNo5), Function(f) f.BtnF2Tenkai3RF))
     End Sub
 
     <Fact>

@@ -64,7 +64,8 @@ Partial Friend Class KaimeAddForm
                                 ' only once. Example: first {1}, others {2,3,4} gives 1=2=3, 1=2=4
                                 ' and 1=3=4.
                                 For k = j + 1 To KeirinInfo.GetMaxKyosoSu
-                                    If k <> i Then
+                                    ' A combination is taken only for its lowest rider that can be first.
+                                    If k <> i AndAlso Not ((j < i AndAlso i1chaku(j) = "1" AndAlso i2chaku(i) = "1") OrElse (k < i AndAlso i1chaku(k) = "1" AndAlso i2chaku(i) = "1")) Then
                                         If i2chaku(k) = "1" Then
                                             '該当する3連複の組
                                             nichakuCnt = nichakuCnt + 1
@@ -93,7 +94,7 @@ Partial Friend Class KaimeAddForm
                         If i <> j Then
                             If i2chaku(j) = "1" Then
                                 For k = j + 1 To KeirinInfo.GetMaxKyosoSu
-                                    If k <> i Then
+                                    If k <> i AndAlso Not ((j < i AndAlso i1chaku(j) = "1" AndAlso i2chaku(i) = "1") OrElse (k < i AndAlso i1chaku(k) = "1" AndAlso i2chaku(i) = "1")) Then
                                         If i2chaku(k) = "1" Then
                                             '該当する3連複の組
                                             nichakuCnt = nichakuCnt + 1
