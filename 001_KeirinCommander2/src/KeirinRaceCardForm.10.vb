@@ -100,7 +100,7 @@ Partial Class KeirinRaceCardForm
                     tFlexgrid.Cols(_COL_TAISENSEISEKI_FOR_SHABAN3).Width = 0
                 End If
 
-                If sCntB < 3 Then
+                If sCntB < 2 Then
                     tFlexgrid.Cols(_COL_TAISENSEISEKI_FOR_SHABAN2).Width = 0
                 End If
 
