@@ -211,8 +211,8 @@ Partial Friend Class KeirinRaceCardForm
 
             Call wSb.Clear()
 
-            ' The delete runs in its own transaction and is committed before the insert starts, so
-            ' if the insert later fails the race is left with no Kaime rows at all.
+            ' This delete is committed on its own only when there are no bets to save. Otherwise
+            ' it is rolled back here and repeated in the same transaction as the insert.
             wSb.Append("DELETE from Kaime WHERE kaisaibi=@kaisaibi")
             wSb.Append(" AND kaijyoNo=@kaijyoNo")
             wSb.Append(" AND raceNo=@raceNo")
@@ -236,7 +236,7 @@ Partial Friend Class KeirinRaceCardForm
                                     command.ExecuteNonQuery()
                                 End Using
 
-                                transaction.Commit()
+                                If IsNothing(_Kaime) OrElse UBound(_Kaime) = 0 Then transaction.Commit()
                             Catch ex As Exception
                                 transaction.Rollback()
                                 Throw
@@ -271,6 +271,14 @@ Partial Friend Class KeirinRaceCardForm
                     Using connection As SQLiteConnection = GetConnectDB()
                         Using transaction As SQLiteTransaction = connection.BeginTransaction()
                             Try
+                                Using command As SQLiteCommand = connection.CreateCommand()
+                                    command.CommandText = "DELETE from Kaime WHERE kaisaibi=@kaisaibi AND kaijyoNo=@kaijyoNo AND raceNo=@raceNo"
+                                    command.Parameters.AddWithValue("@kaisaibi", _Kaisaibi)
+                                    command.Parameters.AddWithValue("@kaijyoNo", _KaijyoNo)
+                                    command.Parameters.AddWithValue("@raceNo", _RaceNo)
+                                    command.ExecuteNonQuery()
+                                End Using
+
                                 '更新アダプタを取得.
                                 Using da As New SQLiteDataAdapter(wSb.ToString, connection)
                                     da.SelectCommand.Parameters.AddWithValue("@kaisaibi", _Kaisaibi)
