@@ -261,6 +261,8 @@ Partial Friend Class KeirinRaceCardForm
 
             End Using
 
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+
             '**********************************
             'オッズ名読込
             'コースごとに
@@ -302,6 +304,7 @@ Partial Friend Class KeirinRaceCardForm
             KaimeTotalSet()
 
             HaraimodoshiSet(_Kaisaibi, _KaijyoNo, _RaceNo)
+            End Sub))
 
         Catch ex As Exception
             ExceptionProcess(ex)
