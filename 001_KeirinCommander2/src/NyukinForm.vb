@@ -44,6 +44,7 @@ Friend Class NyukinForm
             ' and the saved value see narrow digits.
             Me.TxtNyukin.Text = StrConv(Me.TxtNyukin.Text, vbNarrow)
             If Not IsNumeric(Me.TxtNyukin.Text) Then
+                Me.TxtNyukin.Enabled = True
                 Me.TxtNyukin.Focus()
                 MessageBox.Show(Me, "金額が不正です。", APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
@@ -51,6 +52,7 @@ Friend Class NyukinForm
 
             ' Together with the 100-yen step check below, 1050 is rejected and 1000 accepted.
             If CInt(Me.TxtNyukin.Text) < 100 Or CInt(Me.TxtNyukin.Text) > 9990000 Then
+                Me.TxtNyukin.Enabled = True
                 Me.TxtNyukin.Focus()
                 MessageBox.Show(Me, "入金指示金額(半角数字)は100円～9,990,000円" & vbCr & "の範囲で指定してください。", APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
@@ -58,6 +60,7 @@ Friend Class NyukinForm
 
             '===入金額チェック==========================================================
             If (CInt(Me.TxtNyukin.Text) Mod 100) <> 0 Then
+                Me.TxtNyukin.Enabled = True
                 Me.TxtNyukin.Focus()
                 MessageBox.Show(Me, "入金指示金額は100円単位で指定してください。", APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
