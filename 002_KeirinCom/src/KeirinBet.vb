@@ -1577,7 +1577,7 @@ Public Class KeirinBet
     ''' 0.5 to 0.6 seconds.
     ''' </summary>
     Private Sub WaitTime(ByVal pTime As Double)
-        Dim EndTime As DateTime = DateAdd(DateInterval.Second, pTime, Now)
+        Dim EndTime As DateTime = Now.AddSeconds(pTime)
         Do While True
             Application.DoEvents()
             ' DoEvents lets the browser's events run on this thread during the pause. A plain
