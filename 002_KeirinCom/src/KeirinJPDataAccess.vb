@@ -442,6 +442,8 @@ Public Class KeirinJPDataAccess
                 Return wResponse
 
             Catch ex As System.Net.WebException
+                ' 解放前にリトライ可否を判定（解放後はステータスを読めない）
+                Dim wRetryable As Boolean = IsRetryableError(ex)
                 ' レスポンスリソースを解放
                 If ex.Response IsNot Nothing Then
                     ' Closing the error response frees its connection. Left open, each failed
@@ -450,7 +452,7 @@ Public Class KeirinJPDataAccess
                 End If
 
                 ' リトライ可能かチェック
-                If wRetryCount >= pRetryMax OrElse Not IsRetryableError(ex) Then
+                If wRetryCount >= pRetryMax OrElse Not wRetryable Then
                     Throw
                 End If
 
