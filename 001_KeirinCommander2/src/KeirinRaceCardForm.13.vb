@@ -359,6 +359,7 @@ Partial Friend Class KeirinRaceCardForm
                 e.Graphics.DrawLine(pen, CSng(rcSaved.Left), CSng(rcSaved.Top + y),
                     CSng(rcSaved.Left + ((_WidthShijiRitsu * _ShussoHyo(e.Row - 2).ninkiTValueOdds3RT) / 100)), CSng(rcSaved.Top + y))
             End If
+            pen.Dispose()
             e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Border)
             e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content)
         ElseIf e.Col = _COL_TYO4M_KYOSOTOKUTEN Then
@@ -377,6 +378,7 @@ Partial Friend Class KeirinRaceCardForm
                     rcSaved.Left + CInt((_WidthKyosoTokuten * (_ShussoHyo(e.Row - 2).tyo4mKyosoTokuten - _TokutenMin)) / (_TokutenMax - _TokutenMin)),
                     rcSaved.Top + y)
             End If
+            pen.Dispose()
             e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Border)
             e.DrawCell(C1.Win.C1FlexGrid.DrawCellFlags.Content)
 
@@ -397,6 +399,7 @@ Partial Friend Class KeirinRaceCardForm
                         e.Graphics.DrawLine(pen, rcSaved.Left, rcSaved.Top + y,
                         rcSaved.Left + rcSaved.Width, rcSaved.Top + y)
                     End If
+                    pen.Dispose()
                 End If
             End If
         Else
