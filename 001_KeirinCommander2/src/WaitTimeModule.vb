@@ -3,7 +3,7 @@ Module WaitTimeModule
     Public Sub WaitTime(ByVal pTime As Double)
 
         Dim waitUntil As System.DateTime
-        waitUntil = DateAdd(DateInterval.Second, pTime, Now)
+        waitUntil = Now.AddSeconds(pTime)
         ' Loop runs at least once, so zero or negative pTime still waits 50 ms.
         Do
             System.Threading.Thread.Sleep(50)
