@@ -4,7 +4,7 @@ Imports KeirinCom
 Imports KeirinCommander2
 
 ''' <summary>
-''' KaimeAddForm (買目条件指定, K1-K8): each expansion through the dialog's own buttons, against race
+''' KaimeAddForm (買目条件指定): each expansion through the dialog's own buttons, against race
 ''' 21-01 of the stand-in's day 2024-05-29 (7 cars) loaded into a database as the program loads it.
 ''' A line reads "２車単 1-3 12.3": bet type, combination and the odds stored for it.
 ''' </summary>
@@ -78,7 +78,7 @@ Public Class KaimeAddFormTests
 #End Region
 
     <Fact>
-    Public Sub K1_BoxTakesEveryOrderOfTheTickedCars()
+    Public Sub BoxTakesEveryOrderOfTheTickedCars()
         Assert.Equal({"２車単 1-3 12.3", "２車単 3-1 11.6"},
                      Expand(Sub(f) Tick(f.ChkBoxShaNo1, f.ChkBoxShaNo3), Function(f) f.BtnBoxTenkai2RT))
         Assert.Equal({"３連単 1-3-5 43.8", "３連単 1-5-3 50.8", "３連単 3-1-5 41.4", "３連単 3-5-1 44.7", "３連単 5-1-3 53.7", "３連単 5-3-1 50.0"},
@@ -86,7 +86,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K2_FirstPlaceWheelPutsTheAxisFirstBeforeEveryOtherCar()
+    Public Sub FirstPlaceWheelPutsTheAxisFirstBeforeEveryOtherCar()
         ' Every car number up to nine, so cars 8 and 9 of this 7-car race come with no odds.
         Assert.Equal({"２車単 3-1 11.6", "２車単 3-2 20.9", "２車単 3-4 26.1", "２車単 3-5 14.9", "２車単 3-6 34.8", "２車単 3-7 17.4", "２車単 3-8 0.0", "２車単 3-9 0.0"},
                      Expand(Sub(f) Tick(f.ChkNagashi1ShaNo3), Function(f) f.BtnNagashi1Tenkai2RT))
@@ -97,7 +97,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K3_SecondPlaceWheelPutsTheAxisSecond()
+    Public Sub SecondPlaceWheelPutsTheAxisSecond()
         Assert.Equal({"２車単 2-1 30.0", "２車単 3-1 11.6", "２車単 4-1 38.4", "２車単 5-1 20.4", "２車単 6-1 52.5", "２車単 7-1 24.4", "２車単 8-1 0.0", "２車単 9-1 0.0"},
                      Expand(Sub(f) Tick(f.ChkNagashi2ShaNo1), Function(f) f.BtnNagashi2Tenkai2RT))
         Dim wLines = Expand(Sub(f) Tick(f.ChkNagashi2ShaNo1), Function(f) f.BtnNagashi2Tenkai3RT)
@@ -107,7 +107,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K4_FormationOneTakesOneCarFromEachPlace()
+    Public Sub FormationOneTakesOneCarFromEachPlace()
         ' 1着 {1}, 2着 {3,5}, 3着 {5,7}: a car is never used twice in one line.
         Dim wSet As Action(Of KaimeAddForm) = Sub(f) Tick(f.ChkF1Chaku1ShaNo1, f.ChkF1Chaku2ShaNo3, f.ChkF1Chaku2ShaNo5, f.ChkF1Chaku3ShaNo5, f.ChkF1Chaku3ShaNo7)
         Assert.Equal({"２車単 1-3 12.3", "２車単 1-5 19.3"}, Expand(wSet, Function(f) f.BtnF1Tenkai2RT))
@@ -118,7 +118,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K5_FormationTwoJoinsTheAxisToEachPairOfPartnersInAscendingOrder()
+    Public Sub FormationTwoJoinsTheAxisToEachPairOfPartnersInAscendingOrder()
         Assert.Equal({"３連複 1=3=5 7.8", "３連複 1=3=7 9.4", "３連複 3=5=7 12.9"},
                      Expand(Sub(f) Tick(f.ChkF2Chaku1ShaNo3, f.ChkF2Chaku2ShaNo1, f.ChkF2Chaku2ShaNo5, f.ChkF2Chaku2ShaNo7), Function(f) f.BtnF2Tenkai3RF))
         ' Axes {1,3} with partners {1,3,5}: 1=3=5 comes once, not once per axis.
@@ -127,7 +127,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K6_OddsBorderTakesTheFirstNLinesFromXTimesUp()
+    Public Sub OddsBorderTakesTheFirstNLinesFromXTimesUp()
         Assert.Equal({"２車単 5-3 16.7", "２車単 3-7 17.4", "２車単 1-5 19.3"},
                      Expand(Sub(f)
                                 f.CboOddsBorderKaimeKakeshiki.SelectedIndex = 1
@@ -137,7 +137,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K7_OddsRangeTakesEveryLineWithinItsBounds()
+    Public Sub OddsRangeTakesEveryLineWithinItsBounds()
         Assert.Equal({"３連複 1=2=3 11.6", "３連複 3=5=7 12.9"},
                      Expand(Sub(f)
                                 f.CboOddsHaniKakeshiki.SelectedIndex = 6
@@ -147,7 +147,7 @@ Public Class KaimeAddFormTests
     End Sub
 
     <Fact>
-    Public Sub K8_PopularityRangeCountsFromTheLowestOdds()
+    Public Sub PopularityRangeCountsFromTheLowestOdds()
         Assert.Equal({"３連単 1-3-5 43.8", "３連単 3-5-1 44.7"},
                      Expand(Sub(f)
                                 f.CboNinkiKakeshiki.SelectedIndex = 5

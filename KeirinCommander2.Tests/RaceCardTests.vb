@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Imports KeirinCommander2
 
 ''' <summary>
-''' The race card's jobs (jobs.md R1-R25), each through the card's own handlers as a user starts
+''' The race card's jobs, each through the card's own handlers as a user starts
 ''' them, against the racing-site stand-in's day 2024-05-29, and the rules they rest on. Dialogs the
 ''' card opens are answered by a watcher on the card's thread; every message box it meets is
 ''' recorded and closed with OK.
@@ -165,7 +165,7 @@ Public Class RaceCardTests
 #End Region
 
     <Fact>
-    Public Sub R1_CardShowsRaceRidersLinePredictionOddsAndPayouts()
+    Public Sub CardShowsRaceRidersLinePredictionOddsAndPayouts()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             Assert.Equal("21:" & KeirinInfo.GetKaijyoCompactName("21"), card.C1FlexGridRaceInfo1(0, 0))
             Assert.Contains("締め切られました", CStr(card.C1FlexGridRaceInfo1(0, 7)))
@@ -188,7 +188,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R2_BetTypeRadioSwitchesTheOddsTableAndIsRemembered()
+    Public Sub BetTypeRadioSwitchesTheOddsTableAndIsRemembered()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             card.RdoOddsKachishiki2.PerformClick()
             Assert.Equal(42, UBound(Odds(card)))
@@ -199,7 +199,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R3_HeaderClickSortsTheOddsTable()
+    Public Sub HeaderClickSortsTheOddsTable()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             ClickCell(card.C1FlexGridType1OddsHyo, 1, 2)        ' 買目
             Assert.Equal("1-2-3", Odds(card)(1).kaime)
@@ -211,7 +211,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R4_OddsRowsArePickedOneByOneUpwardsAllAndNone()
+    Public Sub OddsRowsArePickedOneByOneUpwardsAllAndNone()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             ClickCell(card.C1FlexGridType1OddsHyo, 2, 7)
             Assert.Equal("■", card.C1FlexGridType1OddsHyo(2, 7))
@@ -230,7 +230,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R5_PickedOddsMoveIntoTheBetListAndFundAllocationSizesThem()
+    Public Sub PickedOddsMoveIntoTheBetListAndFundAllocationSizesThem()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) AnswerShikinHaibun(f, 1, 200))
             TransferTopOdds(card, 2)
@@ -248,7 +248,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R6_LinesAddedThroughTheConditionsDialogJoinTheBetList()
+    Public Sub LinesAddedThroughTheConditionsDialogJoinTheBetList()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of KaimeAddForm)(
                 Sub(f)
@@ -264,7 +264,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R7_PredictedBetsBecomeBetLines()
+    Public Sub PredictedBetsBecomeBetLines()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) f.BtnCancel.PerformClick())
             ClickCell(card.C1FlexGridYoso, 1, 0)                ' 資金配分表に転送
@@ -276,7 +276,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R8_FundAllocationMeetsTheTargetProfitWithThePerTypeAdjustedOdds()
+    Public Sub FundAllocationMeetsTheTargetProfitWithThePerTypeAdjustedOdds()
         RegistryCom.SaveCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "Odds6AdjustmentPercentage", "50")
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) f.BtnCancel.PerformClick())
@@ -296,7 +296,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R9_R10_R11_BetLineIsDeletedRestakedAndTheListSorted()
+    Public Sub BetLineIsDeletedRestakedAndTheListSorted()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) AnswerShikinHaibun(f, 1, 100))
             TransferTopOdds(card, 3)
@@ -322,7 +322,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R12_BetListIsClearedAfterConfirming()
+    Public Sub BetListIsClearedAfterConfirming()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) f.BtnCancel.PerformClick())
             TransferTopOdds(card, 2)
@@ -347,7 +347,7 @@ Public Class RaceCardTests
 
 
     <Fact>
-    Public Sub R14_ProfitAndLossTableOpensAndGoesToTheChosenRace()
+    Public Sub ProfitAndLossTableOpensAndGoesToTheChosenRace()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             ' a bet bought on race 1 (as 車券購入 records it): 3-1-5 and 1-3-5, 200 each
             w.Answer(Of ShikinHaibunForm)(Sub(f) AnswerShikinHaibun(f, 1, 200))
@@ -377,7 +377,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R15_OneRaceIsRefreshedFromTheSite()
+    Public Sub OneRaceIsRefreshedFromTheSite()
         Using w As New DialogWatcher, card = OpenCard("35", "01")
             ' only the programme is stored for meeting 35: no odds yet
             Assert.Equal(0, UBound(Odds(card)))
@@ -389,7 +389,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R16_PreviousAndNextRaceLoad()
+    Public Sub PreviousAndNextRaceLoad()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             card.BtnBeforeRace.PerformClick()                   ' none before race 1
             Assert.Equal("01", Field(card, "_RaceNo"))
@@ -406,7 +406,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R17_ChosenRaceLoadsWithItsRidersAndLinePrediction()
+    Public Sub ChosenRaceLoadsWithItsRidersAndLinePrediction()
         Using w As New DialogWatcher, card = OpenCard("21", "01"), other = OpenCard("35", "02")
             w.Answer(Of SelectRaceForm)(
                 Sub(f)
@@ -425,7 +425,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R18_OddsAdjustmentRatesChangeTheAdjustedOdds()
+    Public Sub OddsAdjustmentRatesChangeTheAdjustedOdds()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             w.Answer(Of ShikinHaibunForm)(Sub(f) f.BtnCancel.PerformClick())
             TransferTopOdds(card, 1)
@@ -448,7 +448,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R19_R20_RiderTableSortsByAHeaderAndARidersHistoryOpens()
+    Public Sub RiderTableSortsByAHeaderAndARidersHistoryOpens()
         ' an earlier race of 高橋 悠真 (014111)
         Sql("INSERT OR REPLACE INTO KaisaiInfo (kaisaibi, kaijyoNo, grade, nichime, title) VALUES ('20240501', '21', '4', '1', '前節')")
         Sql("INSERT OR REPLACE INTO RaceInfo (kaisaibi, kaijyoNo, raceNo, encPrmR, raceName, denwashimekiri, shussoTime, chushiFlg) VALUES ('20240501', '21', '03', '', 'A級予選', '1100', '1105', '0')")
@@ -472,7 +472,7 @@ Public Class RaceCardTests
     End Sub
 
     <Fact>
-    Public Sub R25_DeadlineCountsDownAndTheClockRuns()
+    Public Sub DeadlineCountsDownAndTheClockRuns()
         Using w As New DialogWatcher, card = OpenCard("21", "01")
             SetField(card, "_ChushiFlg", 0)
             SetField(card, "_DenwaShimekiriDateTime", Now.AddSeconds(3 * 3600 + 30))
