@@ -7,12 +7,12 @@
 # none. The stand-ins stop when the program ends.
 set -e
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
-APP="$ROOT/001_KeirinCommander2/src/bin/Debug/net48/KeirinCommander2.exe"
+APP="$ROOT/KeirinCommander2/bin/Debug/net48/KeirinCommander2.exe"
 JP="$ROOT/stubs/KeirinJPServer/bin/Debug/net48/KeirinJPServer.exe"
 LICENCE="$ROOT/stubs/LicenseServer/bin/Debug/net48/LicenseServer.exe"
 
 if [ ! -f "$APP" ] || [ ! -f "$JP" ] || [ ! -f "$LICENCE" ]; then
-    for p in 001_KeirinCommander2/src/KeirinCommander2.vbproj stubs/KeirinJPServer/KeirinJPServer.vbproj stubs/LicenseServer/LicenseServer.vbproj; do
+    for p in KeirinCommander2/KeirinCommander2.vbproj stubs/KeirinJPServer/KeirinJPServer.vbproj stubs/LicenseServer/LicenseServer.vbproj; do
         dotnet build "$ROOT/$p"
     done
 fi

@@ -1,5 +1,5 @@
 ' Stand-in for the racing site's JSON interface (https://keirin.jp/pc/json), the server that
-' KeirinJPDataAccess (002_KeirinCom) downloads the programme, race cards, odds and results from.
+' KeirinJPDataAccess (KeirinCom) downloads the programme, race cards, odds and results from.
 ' It answers the same bodyless POSTs, <base>?...&type=XXX, from a data folder holding one JSON
 ' document per answer, named after the query's keys:
 '   JSJ057_<kday>.json                    meetings of a day
