@@ -73,7 +73,7 @@ Partial Class KeirinRaceCardForm
                 '車番数に応じて対戦成績の非表示設定
 
                 Dim sCntB As Integer
-                sCntB = CInt(UBound(_ShussoHyo))
+                sCntB = UBound(_ShussoHyo)
 
                 ' Columns for car numbers above the rider count are hidden by setting their width
                 ' to 0. For example, 7 riders hide the columns for 8 and 9. This method never sets

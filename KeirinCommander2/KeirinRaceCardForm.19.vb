@@ -444,7 +444,7 @@ Partial Friend Class KeirinRaceCardForm
             ' A rider's rank is 1 plus the number of other riders with a strictly larger count.
             ' Higher counts therefore rank first, and tied riders share a rank while the next rank
             ' is skipped: counts 5, 5, 3 give ranks 1, 1, 3.
-            For I As Integer = 1 To CInt(UBound(RetRaceInfo, 1))
+            For I As Integer = 1 To UBound(RetRaceInfo, 1)
 
                 tempJyuni = 1
                 For I2 = 1 To UBound(RetRaceInfo, 1)
