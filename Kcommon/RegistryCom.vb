@@ -37,4 +37,26 @@ Public Class RegistryCom
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 値を読み、SaveCurrentUserProtectedRegistry で保護した値を元の文字に戻して返す。
+    ''' 保護されていない以前の値はそのまま返す(次の保存で保護される)。
+    ''' </summary>
+    Public Function GetCurrentUserProtectedRegistry(ByVal pSubKey As String, ByVal pValueName As String, ByVal pDefault As String) As String
+        Dim wValue As String = GetCurrentUserRegistry(pSubKey, pValueName, pDefault)
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(wValue), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As FormatException
+            Return wValue
+        Catch ex As System.Security.Cryptography.CryptographicException
+            Return wValue
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 値を現在の Windows ユーザーだけが戻せる形に保護し、Base64 の文字にして書く。
+    ''' </summary>
+    Public Sub SaveCurrentUserProtectedRegistry(ByVal pSubKey As String, ByVal pValueName As String, ByVal pValue As String)
+        SaveCurrentUserRegistry(pSubKey, pValueName, Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(pValue), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
+    End Sub
+
 End Class

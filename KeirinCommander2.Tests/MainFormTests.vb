@@ -197,6 +197,10 @@ Public Class MainFormTests
                 Dim wLogin = f.GetLoginInfo()
                 Assert.Equal({"user2", "pass2", "1234"}, {wLogin.id, wLogin.pwd, wLogin.an})
             End Using
+            ' The registry holds them protected, not as typed.
+            For Each wName As String In {"LoginId2", "Password2", "AnsyoNo2"}
+                Assert.DoesNotContain(RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, wName, ""), {"user2", "pass2", "1234"})
+            Next
         Finally
             CloseMain(wMain)
         End Try

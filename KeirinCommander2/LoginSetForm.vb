@@ -25,19 +25,19 @@ Friend Class LoginSetForm
             End If
 
             Me.TxtBiko1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko1", "")
-            Me.TxtLoginId1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId1", "")
-            Me.TxtPassword1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password1", "")
-            Me.TxtAnsyoNo1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo1", "")
+            Me.TxtLoginId1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId1", "")
+            Me.TxtPassword1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password1", "")
+            Me.TxtAnsyoNo1.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo1", "")
 
             Me.TxtBiko2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko2", "")
-            Me.TxtLoginId2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId2", "")
-            Me.TxtPassword2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password2", "")
-            Me.TxtAnsyoNo2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo2", "")
+            Me.TxtLoginId2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId2", "")
+            Me.TxtPassword2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password2", "")
+            Me.TxtAnsyoNo2.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo2", "")
 
             Me.TxtBiko3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko3", "")
-            Me.TxtLoginId3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId3", "")
-            Me.TxtPassword3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password3", "")
-            Me.TxtAnsyoNo3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo3", "")
+            Me.TxtLoginId3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId3", "")
+            Me.TxtPassword3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password3", "")
+            Me.TxtAnsyoNo3.Text = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo3", "")
         Catch ex As Exception
             ErrorModule.ExceptionProcess(ex)
 
@@ -63,19 +63,19 @@ Friend Class LoginSetForm
 
 
             mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko1", Trim(Me.TxtBiko1.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId1", Trim(Me.TxtLoginId1.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password1", Trim(Me.TxtPassword1.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo1", Trim(Me.TxtAnsyoNo1.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId1", Trim(Me.TxtLoginId1.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password1", Trim(Me.TxtPassword1.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo1", Trim(Me.TxtAnsyoNo1.Text))
 
             mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko2", Trim(Me.TxtBiko2.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId2", Trim(Me.TxtLoginId2.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password2", Trim(Me.TxtPassword2.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo2", Trim(Me.TxtAnsyoNo2.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId2", Trim(Me.TxtLoginId2.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password2", Trim(Me.TxtPassword2.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo2", Trim(Me.TxtAnsyoNo2.Text))
 
             mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko3", Trim(Me.TxtBiko3.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId3", Trim(Me.TxtLoginId3.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password3", Trim(Me.TxtPassword3.Text))
-            mKeirinInvestorPE.RegistryCom.SaveCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo3", Trim(Me.TxtAnsyoNo3.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId3", Trim(Me.TxtLoginId3.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password3", Trim(Me.TxtPassword3.Text))
+            mKeirinInvestorPE.RegistryCom.SaveCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo3", Trim(Me.TxtAnsyoNo3.Text))
 
             Me.Close()
         Catch ex As Exception
@@ -106,9 +106,9 @@ Friend Class LoginSetForm
         Dim txtBiko() As TextBox = {Me.TxtBiko1, Me.TxtBiko2, Me.TxtBiko3}
         For i As Integer = 1 To 3
             Dim num As String = i.ToString
-            If Not (mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId" & num, "") = Trim(txtLgnId(i - 1).Text) AndAlso
-                    mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password" & num, "") = Trim(txtPassword(i - 1).Text) AndAlso
-                    mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo" & num, "") = Trim(txtAnsyoNo(i - 1).Text)) OrElse
+            If Not (mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId" & num, "") = Trim(txtLgnId(i - 1).Text) AndAlso
+                    mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password" & num, "") = Trim(txtPassword(i - 1).Text) AndAlso
+                    mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo" & num, "") = Trim(txtAnsyoNo(i - 1).Text)) OrElse
                     mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Biko" & num, "") <> Trim(txtBiko(i - 1).Text) Then
                 HenkoAri = True
             End If
@@ -231,9 +231,9 @@ Friend Class LoginSetForm
             ElseIf mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginInfo", "1") = "3" Then
                 no = "3"
             End If
-            GetLoginInfo.id = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId" & no, "")
-            GetLoginInfo.pwd = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password" & no, "")
-            GetLoginInfo.an = mKeirinInvestorPE.RegistryCom.GetCurrentUserRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo" & no, "")
+            GetLoginInfo.id = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "LoginId" & no, "")
+            GetLoginInfo.pwd = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "Password" & no, "")
+            GetLoginInfo.an = mKeirinInvestorPE.RegistryCom.GetCurrentUserProtectedRegistry(mKeirinInvestorPE.REG_LOGIN_SUBKEY, "AnsyoNo" & no, "")
         Catch ex As Exception
             ErrorModule.ExceptionProcess(ex)
         End Try

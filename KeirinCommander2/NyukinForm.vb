@@ -81,9 +81,9 @@ Friend Class NyukinForm
                 strLoginNo = "3"
             End If
 
-            loginInfo.id = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginId" & strLoginNo, "")
-            loginInfo.pwd = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "Password" & strLoginNo, "")
-            loginInfo.an = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "AnsyoNo" & strLoginNo, "")
+            loginInfo.id = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "LoginId" & strLoginNo, "")
+            loginInfo.pwd = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "Password" & strLoginNo, "")
+            loginInfo.an = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "AnsyoNo" & strLoginNo, "")
 
             ' All three login values must be non-blank; nothing is saved when one is missing.
             If Trim(loginInfo.id) = "" OrElse Trim(loginInfo.pwd) = "" OrElse Trim(loginInfo.an) = "" Then

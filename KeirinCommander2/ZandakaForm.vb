@@ -148,9 +148,9 @@ Friend Class ZandakaForm
             End If
 
             Dim login_info As New KeirinBet.LoginInfoStruct
-            login_info.id = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginId" & loginNo, String.Empty)
-            login_info.pwd = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "Password" & loginNo, String.Empty)
-            login_info.an = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "AnsyoNo" & loginNo, String.Empty)
+            login_info.id = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "LoginId" & loginNo, String.Empty)
+            login_info.pwd = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "Password" & loginNo, String.Empty)
+            login_info.an = RegistryCom.GetCurrentUserProtectedRegistry(REG_LOGIN_SUBKEY, "AnsyoNo" & loginNo, String.Empty)
 
 
             iResult = KeirinBet.ZandakaShori(APP_TITLE, APP_NAME, login_info, Me, 0)
